@@ -17,8 +17,8 @@ Partial Public Class Form1
             ' Left drops the last five characters of pathName, and the ComboBox1 text is used as a
             ' folder name under what remains. A pathName shorter than five characters gives Left a
             ' negative length, which throws.
-            Label53.Text = Left(e.pathName, Len(e.pathName) - 5) & "\" & ComboBox1.Text & "\" & e.fileName
-            ImageKit2.File.FileName = Left(e.pathName, Len(e.pathName) - 5) & "\" & ComboBox1.Text & "\" & e.fileName
+            Label53.Text = Strings.Left(e.pathName, Len(e.pathName) - 5) & "\" & ComboBox1.Text & "\" & e.fileName
+            ImageKit2.File.FileName = Strings.Left(e.pathName, Len(e.pathName) - 5) & "\" & ComboBox1.Text & "\" & e.fileName
         End If
         ' Only ImageKit1 is loaded here. ImageKit2 receives a file name but no LoadFile call.
         ImageKit1.File.LoadFile()

@@ -4,37 +4,37 @@ Imports Jiun.Windows.Forms
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub gl3_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles gl3.Click
+    Private Sub gl3_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles LeftButton3.Click
         GuideFormat = 3
         loadg()
     End Sub
 
-    Private Sub gl4_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles gl4.Click
+    Private Sub gl4_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles LeftButton4.Click
         GuideFormat = 4
         loadg()
     End Sub
 
-    Private Sub gl5_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles gl5.Click
+    Private Sub gl5_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles LeftButton5.Click
         GuideFormat = 5
         loadg()
     End Sub
 
-    Private Sub gl6_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles gl6.Click
+    Private Sub gl6_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles LeftButton6.Click
         GuideFormat = 6
         loadg()
     End Sub
 
-    Private Sub gl7_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles gl7.Click
+    Private Sub gl7_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles LeftButton7.Click
         GuideFormat = 7
         loadg()
     End Sub
 
-    Private Sub gl8_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles gl8.Click
+    Private Sub gl8_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles LeftButton8.Click
         GuideFormat = 8
         loadg()
     End Sub
 
-    Private Sub gr1_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles gr1.Click
+    Private Sub gr1_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles RightButton1.Click
         ' The layout number depends on the page count in ComboBox4. For example, ２面 gives 3. Any
         ' other text leaves GuideFormat unchanged, and loadg reloads the current layout.
         If ComboBox4.Text = "１面" Then
@@ -52,7 +52,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub gr2_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles gr2.Click
+    Private Sub gr2_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles RightButton2.Click
         If ComboBox4.Text = "２面" Then
             GuideFormat = 4
         ElseIf ComboBox4.Text = "４面" Then
@@ -65,7 +65,7 @@ Partial Public Class Form1
         loadg()
     End Sub
 
-    Private Sub gr3_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles gr3.Click
+    Private Sub gr3_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles RightButton3.Click
         If ComboBox4.Text = "４面" Then
             GuideFormat = 7
         ElseIf ComboBox4.Text = "６面" Then
@@ -76,7 +76,7 @@ Partial Public Class Form1
         loadg()
     End Sub
 
-    Private Sub gr4_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles gr4.Click
+    Private Sub gr4_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles RightButton4.Click
         If ComboBox4.Text = "４面" Then
             GuideFormat = 8
         ElseIf ComboBox4.Text = "６面" Then
@@ -87,7 +87,7 @@ Partial Public Class Form1
         loadg()
     End Sub
 
-    Private Sub gr5_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles gr5.Click
+    Private Sub gr5_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles RightButton5.Click
         If ComboBox4.Text = "６面" Then
             GuideFormat = 11
         Else
@@ -97,7 +97,7 @@ Partial Public Class Form1
         loadg()
     End Sub
 
-    Private Sub gr6_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles gr6.Click
+    Private Sub gr6_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles RightButton6.Click
         If ComboBox4.Text = "６面" Then
             GuideFormat = 12
         Else
@@ -106,12 +106,12 @@ Partial Public Class Form1
         loadg()
     End Sub
 
-    Private Sub gr7_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles gr7.Click
+    Private Sub gr7_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles RightButton7.Click
         GuideFormat = 15
         loadg()
     End Sub
 
-    Private Sub gr8_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles gr8.Click
+    Private Sub gr8_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles RightButton8.Click
         GuideFormat = 16
         loadg()
     End Sub

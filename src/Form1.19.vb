@@ -370,7 +370,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub lot_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lot.Click
+    Private Sub lot_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LotLabel.Click
 
     End Sub
 

@@ -274,7 +274,7 @@ llpnext:
         Mmain.ToolStripStatusLabel.Text = ""
     End Sub
 
-    Private Sub sakujyo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sakujyo.Click
+    Private Sub sakujyo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteMenuItem.Click
         dlayer()
     End Sub
     ''' <summary>

@@ -66,7 +66,7 @@ Partial Public Class Form1
         If Label18.Text = "裏表紙" Then
             '裏表紙 保存
             Using bmp As Image = ImageKit3.Image
-                Using hB As New Bitmap(bmp.Size.Width, bmp.Size.Height, Imaging.PixelFormat.Format32bppArgb)
+                Using hB As New Bitmap(bmp.Size.Width, bmp.Size.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
                     ' This sets only the DPI metadata written to the JPEG. The pixel size is
                     ' unchanged.
                     hB.SetResolution(300.0F, 300.0F)
@@ -135,7 +135,7 @@ Partial Public Class Form1
                 ' Each page is half the spread wide and both axes lose 60 pixels, a 30-pixel
                 ' margin per edge. For example, 2400x1240 gives 1140x1180. The width comes from a
                 ' Double and is rounded to Integer, so odd widths round to even.
-                Using hB As New Bitmap(bmp.Size.Width / 2 - 60, bmp.Size.Height - 60, Imaging.PixelFormat.Format32bppArgb)
+                Using hB As New Bitmap(bmp.Size.Width / 2 - 60, bmp.Size.Height - 60, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
                     hB.SetResolution(300.0F, 300.0F)
 
                     Using hG As Graphics = Graphics.FromImage(hB)
