@@ -11,3 +11,4 @@ Public Class StartTests
         Assert.True(MyProject.Forms.StartForm.Visible)
     End Sub
 End Class
+
