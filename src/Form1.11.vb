@@ -252,7 +252,7 @@ Partial Public Class Form1
     End Sub
     ''' <summary>
     ''' Builds a blank page background from a white image scaled to three times the page size, using
-    ''' the header size when LabelPageSize is 26. It is saved as Np1data\LabelPageSize-b.jpg, the
+    ''' the header size when LabelPageSize is 26. It is saved as np1data\LabelPageSize-b.jpg, the
     ''' file loaddeta2 checks for, so later calls load it instead of rebuilding it.
     ''' </summary>
     Public Sub setbc()
@@ -283,10 +283,10 @@ Partial Public Class Form1
         ImageKit1.Refresh()
         ' ImageKit1 only serves as scratch space here, and ImageKit3 reads the saved file back
         ' below.
-        ImageKit1.File.FileName = gyotai & "\" & sfilename & "\Np1data\" & LabelPageSize & "-b.jpg"
+        ImageKit1.File.FileName = gyotai & "\" & sfilename & "\np1data\" & LabelPageSize & "-b.jpg"
         ImageKit1.File.JpegQuality = 100
         ImageKit1.File.SaveFile()
-        ImageKit3.File.FileName = gyotai & "\" & sfilename & "\Np1data\" & LabelPageSize & "-b.jpg"
+        ImageKit3.File.FileName = gyotai & "\" & sfilename & "\np1data\" & LabelPageSize & "-b.jpg"
         ImageKit3.File.LoadImageFromFile()
         ImageKit3.Display()
     End Sub
@@ -379,7 +379,7 @@ Partial Public Class Form1
     Public Sub loaddeta2()
         Dim gyotai As String = Application.StartupPath
         Dim dir202 As String
-        dir202 = gyotai & "\" & sfilename & "\Np1data\" & LabelPageSize & "-b.jpg"
+        dir202 = gyotai & "\" & sfilename & "\np1data\" & LabelPageSize & "-b.jpg"
         If LabelPageSize = 26 Then
             If ImageKit3.Width < Panel1.Height * 0.99 * (HeaderWidth / HeaderHeight) Then
                 ImageKit3.Height = Panel1.Width * 0.99 * (HeaderHeight / HeaderWidth)
@@ -428,7 +428,7 @@ Partial Public Class Form1
             ImageKit3.ToolBar = IkToolBar2
             IkToolBar1.TargetImageKit = ImageKit3
             IkToolBar1.SettingsForEachImageKit = True
-            ImageKit3.File.FileName = gyotai & "\" & sfilename & "\Np1data\" & LabelPageSize & "-b.jpg"
+            ImageKit3.File.FileName = gyotai & "\" & sfilename & "\np1data\" & LabelPageSize & "-b.jpg"
             ImageKit3.File.LoadImageFromFile()
             ImageKit3.Display()
         Else

@@ -97,8 +97,7 @@ Partial Public Class Form1
         ImageKitThumb1.Size = New System.Drawing.Size(195, 250)
         If Trim(ImageKitThumb1.ThumbnailFile) <> "" Then ImageKitThumb1.UpdateThumbnailFile()
         Dim s As String
-        ' Images live in StartupPath\sfilename\Gdata. copyg writes to "gdata" in lower case, which
-        ' is the same folder on Windows.
+        ' Images live in StartupPath\sfilename\Gdata.
         s = fn & "\" + sfilename + "\Gdata"
 
         ImageKitThumb1.FilePath = s
@@ -480,8 +479,8 @@ Partial Public Class Form1
                     ' A file whose name already exists in gdata is skipped, even though Copy would
                     ' overwrite. When several selected files share one name, only the first is
                     ' copied.
-                    If System.IO.File.Exists(baseDir & "\" + sfilename + "\gdata\" & fn) = False Then
-                        File.Copy(fp, baseDir & "\" + sfilename + "\gdata\" & fn, True)
+                    If System.IO.File.Exists(baseDir & "\" + sfilename + "\Gdata\" & fn) = False Then
+                        File.Copy(fp, baseDir & "\" + sfilename + "\Gdata\" & fn, True)
                     End If
                 End If
             Next stf

@@ -143,11 +143,11 @@ Partial Public Class Form1
         ImageKit1.Refresh()
         ' The file must be saved before ImageKit3 loads it below, because the preview reads back
         ' this same "<page>-b.jpg" file.
-        ImageKit1.File.FileName = slm & "\" & sfilename & "\Np1data\" & LabelPageSize & "-b.jpg"
+        ImageKit1.File.FileName = slm & "\" & sfilename & "\np1data\" & LabelPageSize & "-b.jpg"
         ImageKit1.File.JpegQuality = 100
         ImageKit1.File.SaveFile()
 
-        ImageKit3.File.FileName = slm & "\" & sfilename & "\Np1data\" & LabelPageSize & "-b.jpg"
+        ImageKit3.File.FileName = slm & "\" & sfilename & "\np1data\" & LabelPageSize & "-b.jpg"
         ImageKit3.File.LoadImageFromFile()
         ImageKit3.Display(DisplayMode.FitBestFit)
         ImageKit3.Refresh()
@@ -273,11 +273,11 @@ Partial Public Class Form1
             ImageKit1.Effect.Resize(PhotoWidth * 3, PhotoHeight * 3)
         End If
         ImageKit1.Refresh()
-        ImageKit1.File.FileName = slm & "\" & sfilename & "\Np1data\" & LabelPageSize & "-b.jpg"
+        ImageKit1.File.FileName = slm & "\" & sfilename & "\np1data\" & LabelPageSize & "-b.jpg"
         ImageKit1.File.JpegQuality = 100
         ImageKit1.File.SaveFile()
 
-        ImageKit3.File.FileName = slm & "\" & sfilename & "\Np1data\" & LabelPageSize & "-b.jpg"
+        ImageKit3.File.FileName = slm & "\" & sfilename & "\np1data\" & LabelPageSize & "-b.jpg"
         ImageKit3.File.LoadImageFromFile()
         ImageKit3.Display(DisplayMode.FitBestFit)
 

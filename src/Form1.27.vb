@@ -65,9 +65,9 @@ Partial Public Class Form1
             ImageKit1.Effect.Resize(HeaderWidth * 3, HeaderHeight * 3, True)
             ImageKit1.Refresh()
             ' This writes the resized blank image over the copied cover background,
-            ' Np1data\26-b.jpg in the new folder. That is why the notice above says cover data is
+            ' np1data\26-b.jpg in the new folder. That is why the notice above says cover data is
             ' not carried over.
-            ImageKit1.File.FileName = cfs & "\" & Mid(p3, 1, Len(p3) - 4) & "\Np1data\26-b.jpg"
+            ImageKit1.File.FileName = cfs & "\" & Mid(p3, 1, Len(p3) - 4) & "\np1data\26-b.jpg"
             ImageKit1.File.JpegQuality = 100S
             ImageKit1.File.SaveFile(2, 0)
             Me.Cursor = Cursors.Default

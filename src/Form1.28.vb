@@ -87,8 +87,8 @@ Partial Public Class Form1
             Else
                 ' Copy the stamp into the project's Gdata folder once; an existing file with the
                 ' same name is kept, not replaced.
-                If System.IO.File.Exists(startupPath & "\" & sfilename & "\gdata\" & ffname) = False Then
-                    System.IO.File.Copy(imageloadfile, startupPath & "\" & sfilename & "\gdata\" & ffname, True)
+                If System.IO.File.Exists(startupPath & "\" & sfilename & "\Gdata\" & ffname) = False Then
+                    System.IO.File.Copy(imageloadfile, startupPath & "\" & sfilename & "\Gdata\" & ffname, True)
                 End If
             End If
 

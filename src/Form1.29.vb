@@ -31,10 +31,10 @@ Partial Public Class Form1
             End If
             ' A file already in gdata is kept, so of two dropped files with the same name from
             ' different folders only the first is copied.
-            If File.Exists(Application.StartupPath & "\" & Module1.sfilename & "\gdata\" & fileName) Then
+            If File.Exists(Application.StartupPath & "\" & Module1.sfilename & "\Gdata\" & fileName) Then
                 Continue For
             End If
-            File.Copy(fname, Application.StartupPath & "\" & Module1.sfilename & "\gdata\" & fileName, True)
+            File.Copy(fname, Application.StartupPath & "\" & Module1.sfilename & "\Gdata\" & fileName, True)
 
         Next
         Dim wkErr As String = Application.StartupPath

@@ -68,14 +68,14 @@ Partial Public Class Form1
                 ' The stamp is copied into the project's gdata folder only when a file of that
                 ' name is not already there. An existing file with the same name is kept, not
                 ' replaced.
-                If File.Exists(bpath & "\" & sfilename & "\gdata\" & gstc) = True Then
+                If File.Exists(bpath & "\" & sfilename & "\Gdata\" & gstc) = True Then
                 Else
-                    File.Copy(ts, bpath & "\" & sfilename & "\gdata\" & gstc, True)
+                    File.Copy(ts, bpath & "\" & sfilename & "\Gdata\" & gstc, True)
                 End If
             End If
             Dim crse As Cursor = Cursor.Current
             Cursor.Current = Cursors.WaitCursor
-            ' s2 names the same gdata folder (Windows paths ignore case), so the thumbnail list is
+            ' s2 names the same Gdata folder, so the thumbnail list is
             ' rebuilt to include the copied stamp.
             Thumbnail1.FilePath = s2
             Thumbnail1.GetFiles()

@@ -69,7 +69,7 @@ Public Class ImageAddForm
 
 
             ' The main list reloads from the job's Gdata folder, so files saved or copied here
-            ' appear. "gdata" and "Gdata" name the same folder because Windows paths ignore case.
+            ' appear.
             Form1.ImageKitThumb1.FilePath = aplus_path & "\" & sfilename & "\Gdata"
             Form1.ImageKitThumb1.ThumbnailFile = aplus_path & "\" & sfilename & "\Gdata\thumbnail.dat"
             Form1.ImageKitThumb1.Sort = IMAGEKIT7THUMBLib.SortConstants.ikSortModifiedTime
@@ -140,7 +140,7 @@ Public Class ImageAddForm
                     ' FileName is changed only after the resize, so the save writes to the job's
                     ' gdata folder. The file keeps the source name and extension even though the
                     ' content is JPEG.
-                    ImageKit1.File.FileName = Application.StartupPath() & "\" & sfilename & "\gdata\" & e.fileName
+                    ImageKit1.File.FileName = Application.StartupPath() & "\" & sfilename & "\Gdata\" & e.fileName
 
                     ' JPEG output takes only 24-bit colour or 8-bit grey. Any other depth stops
                     ' here with nothing saved and the image still selected.
@@ -197,7 +197,7 @@ Public Class ImageAddForm
                         Me.Cursor = Cursors.Default
                     End If
 
-                    ImageKit1.File.FileName = Application.StartupPath() & "\" & sfilename & "\gdata\" & e.fileName
+                    ImageKit1.File.FileName = Application.StartupPath() & "\" & sfilename & "\Gdata\" & e.fileName
 
                     If ImageKit1.BitCount = 24 Then 'カラーの場合
                         ImageKit1.File.JpegQuality = 100
@@ -285,7 +285,7 @@ Public Class ImageAddForm
         Else
             ' The overwrite flag replaces any file of the same name already in the job's gdata
             ' folder.
-            System.IO.File.Copy(Label4.Text, kk & "\" & sfilename & "\gdata\" & Label7.Text, True)
+            System.IO.File.Copy(Label4.Text, kk & "\" & sfilename & "\Gdata\" & Label7.Text, True)
             MessageBox.Show("コピーが完了しました。")
         End If
 

@@ -1208,8 +1208,7 @@ Public Class IntroductionForm
         Dim sAppPath As String = ""
 
         sAppPath = Application.StartupPath
-        ' Project layout under the program folder: name\Gdata and name\np1data. Later code writes
-        ' to "Np1data", which is the same folder because Windows paths ignore case.
+        ' Project layout under the program folder: name\Gdata and name\np1data.
         strDir = sAppPath & "\" & sfilename & "\" & "Gdata"
         strNp1Dir = sAppPath & "\" & sfilename & "\" & "np1data"
         Mmain.Label1.Text = strDir
@@ -1264,7 +1263,7 @@ Public Class IntroductionForm
         Do
             ' Writes the same blank image as body pages 1-b.jpg to 25-b.jpg. The loop stops when
             ' ik reaches 26.
-            ImageKit1.File.FileName = sAppPath & "\" & sfilename & "\Np1data\" & ik & "-b.jpg"
+            ImageKit1.File.FileName = sAppPath & "\" & sfilename & "\np1data\" & ik & "-b.jpg"
             ImageKit1.File.JpegQuality = 100
             ImageKit1.File.SaveImageToFile(Newtone.ImageKit.SaveFileType.JpegSave)
             ik = ik + 1
@@ -1275,7 +1274,7 @@ Public Class IntroductionForm
         ImageKit1.Refresh()
         ' The cover is resized from the already-resized page image to three times the cover box
         ' (A5 hard 962×698 gives 2886×2094) and saved as 26-b.jpg.
-        ImageKit1.File.FileName = sAppPath & "\" & sfilename & "\Np1data\26-b.jpg"
+        ImageKit1.File.FileName = sAppPath & "\" & sfilename & "\np1data\26-b.jpg"
         ImageKit1.File.JpegQuality = 100
         ImageKit1.File.SaveImageToFile(Newtone.ImageKit.SaveFileType.JpegSave)
 

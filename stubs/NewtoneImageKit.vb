@@ -1,5 +1,8 @@
 ' Stand-in for Newtone ImageKit.NET (ImageKit, Thumbnail, IkToolBar; commercial, not to be had here).
-' Only the members that taldalor calls.
+' Only the members that taldalor calls: the image it holds is loaded, resized, shown and saved with
+' System.Drawing.
+Imports System.Drawing.Drawing2D
+Imports System.Drawing.Imaging
 
 Namespace Newtone.ImageKit
     Public Enum LoadFileType
@@ -56,17 +59,45 @@ Namespace Newtone.ImageKit.Win
         FitBestFit
     End Enum
 
+    ''' <summary>Loads FileName into the ImageKit and saves its image there.</summary>
     Public Class ImageKitFile
+        Private ReadOnly _owner As ImageKit
+        Friend Sub New(owner As ImageKit)
+            _owner = owner
+        End Sub
         Public Property FileName As String
-        Public Property JpegQuality As Integer
+        Public Property JpegQuality As Integer = 75
+        ''' <summary>A path that GDI+ can open here: the program writes Windows separators.</summary>
+        Friend Shared Function LocalPath(path As String) As String
+            Return path.Replace("\"c, IO.Path.DirectorySeparatorChar)
+        End Function
         Public Sub LoadImageFromFile(Optional type As LoadFileType = LoadFileType.DefaultLoad)
+            Using loaded As Image = Image.FromFile(LocalPath(FileName))
+                _owner.SetImage(New Bitmap(loaded))
+            End Using
         End Sub
         Public Sub SaveImageToFile(Optional type As SaveFileType = SaveFileType.JpegSave)
+            Dim jpeg = ImageCodecInfo.GetImageEncoders().First(Function(c) c.FormatID = ImageFormat.Jpeg.Guid)
+            Using parameters As New EncoderParameters(1)
+                parameters.Param(0) = New EncoderParameter(Encoder.Quality, CLng(JpegQuality))
+                _owner.CurrentImage.Save(LocalPath(FileName), jpeg, parameters)
+            End Using
         End Sub
     End Class
 
     Public Class ImageKitEffect
-        Public Sub Resize(width As Integer, height As Integer, keepRatio As Boolean)
+        Private ReadOnly _owner As ImageKit
+        Friend Sub New(owner As ImageKit)
+            _owner = owner
+        End Sub
+        ''' <summary>Resizes the image to width by height, smoothly when smooth is set.</summary>
+        Public Sub Resize(width As Integer, height As Integer, smooth As Boolean)
+            Dim resized As New Bitmap(width, height)
+            Using g As Graphics = Graphics.FromImage(resized)
+                If smooth Then g.InterpolationMode = InterpolationMode.HighQualityBicubic
+                g.DrawImage(_owner.CurrentImage, 0, 0, width, height)
+            End Using
+            _owner.SetImage(resized)
         End Sub
     End Class
 
@@ -119,12 +150,34 @@ Namespace Newtone.ImageKit.Win
         End Sub
     End Class
 
+    ''' <summary>Holds one image and shows it fitted to the control.</summary>
     Public Class ImageKit
         Inherits Control
+        Private _image As Bitmap
+        Public Sub New()
+            File = New ImageKitFile(Me)
+            Effect = New ImageKitEffect(Me)
+            DoubleBuffered = True
+        End Sub
         Public ReadOnly Property Edit As New ImageKitEdit
-        Public ReadOnly Property File As New ImageKitFile
-        Public ReadOnly Property Effect As New ImageKitEffect
+        Public ReadOnly Property File As ImageKitFile
+        Public ReadOnly Property Effect As ImageKitEffect
+        Friend ReadOnly Property CurrentImage As Bitmap
+            Get
+                Return _image
+            End Get
+        End Property
+        Friend Sub SetImage(image As Bitmap)
+            If _image IsNot Nothing Then _image.Dispose()
+            _image = image
+            Invalidate()
+        End Sub
+        ''' <summary>A copy of the image, which the caller disposes.</summary>
         Public ReadOnly Property Image As Image
+            Get
+                Return New Bitmap(_image)
+            End Get
+        End Property
         Public Property ToolBar As IkToolBar
         Public Property BorderColor As Color
         Public Property BorderVisible As Boolean
@@ -148,8 +201,16 @@ Namespace Newtone.ImageKit.Win
         Public Property TransparentGreen As Byte
         Public Property TransparentBlue As Byte
         Public Sub Display()
+            Invalidate()
         End Sub
         Public Sub Display(mode As DisplayMode)
+            Invalidate()
+        End Sub
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            If _image Is Nothing Then Exit Sub
+            Dim scale = Math.Min(ClientSize.Width / _image.Width, ClientSize.Height / _image.Height)
+            e.Graphics.DrawImage(_image, 0, 0, CSng(_image.Width * scale), CSng(_image.Height * scale))
         End Sub
     End Class
 
