@@ -387,7 +387,7 @@ Partial Public Class Form1
         ' is left untouched.
         Dim slm As String = Application.StartupPath
         Dim sw As New System.IO.StreamWriter _
-              (slm & "\" & sfilename & ".NP2", False, System.Text.Encoding.GetEncoding("shift_jis"))
+              (slm & "\" & sfilename & ".np2", False, System.Text.Encoding.GetEncoding("shift_jis"))
         sw.WriteLine(PaperType)
         sw.WriteLine(ProductKind)
         sw.WriteLine(PhotoCount) 'アルバムのサイズ(p)
@@ -483,7 +483,7 @@ Partial Public Class Form1
 
         Dim slm As String = Application.StartupPath
         Dim sw As New System.IO.StreamWriter _
-              (slm & "\" & sfilename & ".NP2", False, System.Text.Encoding.GetEncoding("shift_jis"))
+              (slm & "\" & sfilename & ".np2", False, System.Text.Encoding.GetEncoding("shift_jis"))
         sw.WriteLine(PaperType)
         sw.WriteLine(ProductKind)
         sw.WriteLine(PhotoCount) 'アルバムのサイズ(p)

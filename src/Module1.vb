@@ -183,14 +183,13 @@ Module Module1
     End Sub
 
     ''' <summary>
-    ''' Writes the layout to StartupPath\sfilename.NP2, replacing any existing file. The line order
-    ''' must stay in step with loadlffile, which assigns by line number. Windows ignores case in
-    ''' file names, so .NP2 matches the *.np2 filter.
+    ''' Writes the layout to StartupPath\sfilename.np2, replacing any existing file. The line order
+    ''' must stay in step with loadlffile, which assigns by line number.
     ''' </summary>
     Sub savefiles()
         Dim appPath As String = Application.StartupPath
-        ' An empty sfilename gives a file named just .NP2.
-        Dim sw As New System.IO.StreamWriter(appPath & "\" & sfilename & ".NP2", False, System.Text.Encoding.GetEncoding("shift_jis"))
+        ' An empty sfilename gives a file named just .np2.
+        Dim sw As New System.IO.StreamWriter(appPath & "\" & sfilename & ".np2", False, System.Text.Encoding.GetEncoding("shift_jis"))
 
         sw.WriteLine(PaperType)
         sw.WriteLine(ProductKind)

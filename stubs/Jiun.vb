@@ -224,6 +224,9 @@ Namespace Jiun.Windows.Forms
         Public ReadOnly Property Layer As New LayerRoot
         Public Property MouseOperations As New MouseOperations
         Public Property CreateLayerDesigner As CreateLayerDesigner
+        Public Sub New()
+            SetStyle(ControlStyles.SupportsTransparentBackColor, True)
+        End Sub
         Public ReadOnly Property SelectedLayer As Layer()
             Get
                 Return Layer.Items.Where(Function(x) x.Selected).ToArray()

@@ -1,14 +1,52 @@
-Imports taldalor.My
-
 <Collection("program")>
 Public Class StartTests
     <Fact>
     Public Sub StartShowsTheStartMenuInsideTheMainWindow()
-        Dim main = MyProject.Forms.Mmain
-        main.Show()
-        Application.DoEvents()
-        Assert.Contains(MyProject.Forms.StartForm, main.MdiChildren)
-        Assert.True(MyProject.Forms.StartForm.Visible)
+        Dim main = Program.Start()
+        Assert.Contains(Forms.StartForm, main.MdiChildren)
+        Assert.True(Forms.StartForm.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub NewBookMakesItsFoldersPagesAndNp2AndOpensTheEditor()
+        Program.Start()
+        Program.DeleteBook("wizardbook")
+        Forms.StartForm.GcShapeButton1.PerformClick()
+        Dim wizard = Forms.IntroductionForm
+        wizard.TextBox1.Text = "wizardbook"
+        Dialogs.Answer("Cancel")
+        wizard.GcShapeButton1.PerformClick()
+        Dim book = Path.Combine(Application.StartupPath, "wizardbook")
+        Assert.True(Directory.Exists(Path.Combine(book, "Gdata")))
+        For page = 1 To 26
+            Assert.True(File.Exists(Path.Combine(book, "np1data", page & "-b.jpg")), page & "-b.jpg")
+        Next
+        Assert.Equal(16, File.ReadAllLines(book & ".np2").Length)
+        Assert.True(Forms.Form1.Visible)
     End Sub
 End Class
 
+<Collection("program")>
+Public Class OpenBookTests
+    <Fact>
+    Public Sub OpenBookReadsItsNp2AndOpensTheEditorOnItsFirstSpread()
+        Program.Start()
+        Program.DeleteBook("openbook")
+        Forms.StartForm.GcShapeButton1.PerformClick()
+        Forms.IntroductionForm.TextBox1.Text = "openbook"
+        Dialogs.Answer("Cancel")
+        Forms.IntroductionForm.GcShapeButton1.PerformClick()
+        Dim written = File.ReadAllLines(Path.Combine(Application.StartupPath, "openbook.np2"))
+
+        Program.Start()
+        Dialogs.Answer("Open", Path.Combine(Application.StartupPath, "openbook.np2"))
+        Forms.StartForm.GcShapeButton2.PerformClick()
+
+        Assert.Equal("openbook", sfilename)
+        Assert.Equal({PaperType, ProductKind, PhotoCount, PhotoX, PhotoY, PhotoWidth, PhotoHeight, HeaderX, HeaderY,
+                      HeaderWidth, HeaderHeight, LabelFrameWidth, LabelFrameHeight, PageCount, PhotosPerSheet}.Select(Function(v) CStr(v)),
+                     written.Take(15))
+        Assert.True(Forms.Form1.Visible)
+        Assert.Equal(1, LabelPageSize)
+    End Sub
+End Class
