@@ -867,6 +867,7 @@ Partial Class gtool
         Me.MinimizeBox = False
         Me.Name = "gtool"
         Me.TopMost = True
+        Me.MdiParent = Mmain
         Me.GroupBox1.ResumeLayout(False)
         CType(Me.NumericUpDown1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.GroupBox2.ResumeLayout(False)
