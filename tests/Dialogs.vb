@@ -10,6 +10,7 @@ Friend Module Dialogs
     Private ReadOnly Answers As New Queue(Of String())
     Private WithEvents Ticker As New Timer With {.Interval = 100}
     Private _unansweredTicks As Integer
+    Private _fileDialogTicks As Integer
 
     ''' <summary>The texts of the message boxes answered so far; an unanswered one is marked.</summary>
     Friend ReadOnly Messages As New List(Of String)
@@ -57,6 +58,11 @@ Friend Module Dialogs
             Exit Sub
         End If
         _unansweredTicks = 0
+        ' Mono's file dialog makes thumbnails of the folder's images on a thread that deadlocks with a
+        ' click made meanwhile, so a file dialog is answered after a second.
+        _fileDialogTicks += 1
+        If dialog.GetType().Name = "DialogForm" AndAlso _fileDialogTicks < 10 Then Exit Sub
+        _fileDialogTicks = 0
         Dim answer = Answers.Dequeue()
         If dialog.GetType().Name = "MessageBoxForm" Then Messages.Add(text)
         If answer(1) IsNot Nothing Then
