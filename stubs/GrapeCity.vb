@@ -228,8 +228,14 @@ Namespace GrapeCity.Win.BarCode
         Public Property QRCode As Options.QRCode
         Public Property Type As ValueType.BarType
         Public Property Value As String
+        ''' <summary>
+        ''' The QR code of Value, about size pixels wide. Mono can't write a metafile: the image is a PNG,
+        ''' so that Image.Save with ImageFormat.Wmf falls back to writing a PNG, which New Bitmap reads.
+        ''' </summary>
         Public Function CreateMetafile(size As Integer) As Image
-            Return New Bitmap(size, size)
+            Dim code = QRCoder.QRCodeGenerator.GenerateQrCode(Value, QRCoder.QRCodeGenerator.ECCLevel.M)
+            Dim png = New QRCoder.PngByteQRCode(code).GetGraphic(Math.Max(1, size \ code.ModuleMatrix.Count))
+            Return Image.FromStream(New IO.MemoryStream(png))
         End Function
     End Class
 End Namespace
