@@ -2433,7 +2433,7 @@ Public Class IntroductionForm
         Using image
             ' Using disposes the metafile after it is saved. Image.Save throws if the folder does
             ' not exist.
-            image.Save(sAppPath & "\" & sfilename & "\np1data\BarCode.wmf", ImageFormat.Wmf)
+            image.Save(sAppPath & "/" & sfilename & "/np1data/barcode.wmf", ImageFormat.Wmf)
 
         End Using
 

@@ -222,7 +222,7 @@ Module Module1
         Dim oFile As String
 
         filePath = ""
-        filePath = appPath
+        filePath = appPath.Replace("/", "\")
 
         ' Cutting at the last backslash moves up one folder: C:\app\bin becomes C:\app.
         If InStr(1, filePath, "\") > 0 Then
@@ -400,7 +400,7 @@ Module Module1
                             ' The cover image comes from np1data\h.jpg in the sfilename folder and
                             ' is stretched to the full header box. A missing file leaves the box
                             ' empty.
-                            fpath = appPath & "\" & sfilename & "\np1data\" & "h.jpg"
+                            fpath = appPath & "/" & sfilename & "/np1data/" & "h.jpg"
                             If System.IO.File.Exists(fpath) Then
                                 fImg = New Bitmap(fpath)
                                 If P = 1 Then
@@ -413,7 +413,7 @@ Module Module1
                             ' 1 and 4 place it at (HeaderX + 21, HeaderY + HeaderHeight - 46), and
                             ' ProductKind 2 at offsets +74 and -99. With HeaderX 100, HeaderY 50
                             ' and HeaderHeight 400, kind 1 lands at (121, 404).
-                            fpath = appPath & "\" & sfilename & "\np1data\" & "barcode.wmf"
+                            fpath = appPath & "/" & sfilename & "/np1data/" & "barcode.wmf"
                             If System.IO.File.Exists(fpath) Then
                                 fImg = New Bitmap(fpath)
                                 If P = 1 Then
@@ -745,9 +745,9 @@ Module Module1
                         ' is kumip(kumiR) as text.
                         aryUTF8 = New String(5) {}
                         aryUTF8(0) = appPath
-                        aryUTF8(1) = "\"
+                        aryUTF8(1) = "/"
                         aryUTF8(2) = sfilename
-                        aryUTF8(3) = "\np1data\"
+                        aryUTF8(3) = "/np1data/"
                         aryUTF8(4) = kumip(kumiR)
                         aryUTF8(5) = ".jpg"
 
@@ -772,7 +772,7 @@ Module Module1
                             Dim fpath3 As String
                             Dim fImg As Bitmap
 
-                            fpath3 = appPath & "\" & sfilename & "\np1data\" & "barcode.wmf"
+                            fpath3 = appPath & "/" & sfilename & "/np1data/" & "barcode.wmf"
                             If System.IO.File.Exists(fpath3) Then
                                 fImg = New Bitmap(fpath3)
                                 wzd1._C1Pdf.DrawImage(fImg, New Rectangle(PhotoX + 21, (PhotoY + (PhotoHeight - 46)), 25, 25), ContentAlignment.MiddleCenter, ImageSizeModeEnum.Stretch)
@@ -782,7 +782,7 @@ Module Module1
                             Dim fpath3 As String
                             Dim fImg As Bitmap
 
-                            fpath3 = appPath & "\" & sfilename & "\np1data\" & "barcode.wmf"
+                            fpath3 = appPath & "/" & sfilename & "/np1data/" & "barcode.wmf"
                             If System.IO.File.Exists(fpath3) Then
                                 fImg = New Bitmap(fpath3)
                                 wzd1._C1Pdf.DrawImage(fImg, New Rectangle(PhotoX + 21, (PhotoY + (PhotoHeight - 46)), 25, 25), ContentAlignment.MiddleCenter, ImageSizeModeEnum.Stretch)
@@ -864,9 +864,9 @@ Module Module1
 
                         aryUTF8 = New String(5) {}
                         aryUTF8(0) = appPath
-                        aryUTF8(1) = "\"
+                        aryUTF8(1) = "/"
                         aryUTF8(2) = sfilename
-                        aryUTF8(3) = "\np1data\"
+                        aryUTF8(3) = "/np1data/"
                         aryUTF8(4) = kumip(kumiR)
                         aryUTF8(5) = ".jpg"
 
@@ -1034,7 +1034,7 @@ Module Module1
 
         filePath = ""
 
-        filePath = appPath
+        filePath = appPath.Replace("/", "\")
 
         ' Output goes to the parent folder of the startup path as sfilename + booksn3 + .pdf, with
         ' no separator. StartupPath C:\app\bin with sfilename order1 and booksn3 A gives

@@ -25,6 +25,8 @@ Partial Class cart
         Me.Label10 = New System.Windows.Forms.Label()
         Me.Label13 = New System.Windows.Forms.Label()
         Me.Label14 = New System.Windows.Forms.Label()
+        Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.PictureBox2 = New System.Windows.Forms.PictureBox()
         Me.SuspendLayout()
         'Button5
         Me.Button5.Location = New System.Drawing.Point(12, 12)
@@ -63,6 +65,16 @@ Partial Class cart
         Me.Label14.TabIndex = 5
         Me.Label14.Text = "しばらくお待ち下さい。"
         Me.Label14.Visible = False
+        'PictureBox1
+        Me.PictureBox1.Location = New System.Drawing.Point(12, 108)
+        Me.PictureBox1.Name = "PictureBox1"
+        Me.PictureBox1.Size = New System.Drawing.Size(388, 480)
+        Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        'PictureBox2
+        Me.PictureBox2.Location = New System.Drawing.Point(400, 108)
+        Me.PictureBox2.Name = "PictureBox2"
+        Me.PictureBox2.Size = New System.Drawing.Size(388, 480)
+        Me.PictureBox2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         'cart
         Me.ClientSize = New System.Drawing.Size(800, 600)
         Me.Controls.Add(Me.Button5)
@@ -71,6 +83,8 @@ Partial Class cart
         Me.Controls.Add(Me.Label10)
         Me.Controls.Add(Me.Label13)
         Me.Controls.Add(Me.Label14)
+        Me.Controls.Add(Me.PictureBox1)
+        Me.Controls.Add(Me.PictureBox2)
         Me.Name = "cart"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "プレビュー・注文"
@@ -83,4 +97,6 @@ Partial Class cart
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
 End Class
