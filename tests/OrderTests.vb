@@ -12,19 +12,33 @@ Public Class OrderTests
 
     Private Const Book As String = "orderbook"
     Private ReadOnly Parent As String = Path.GetDirectoryName(Application.StartupPath)
-    Private ReadOnly Forms As taldalor.My.MyProject.MyForms = taldalor.My.MyProject.Forms
 
-    ''' <summary>
-    ''' Sets the book's globals as the wizard's sizeset does, and writes its finished pages: page n is
-    ''' 40 + n pixels wide, the cover h.jpg 200.
-    ''' </summary>
+    ''' <summary>A new book through the wizard, which opens it in Form1 on its first spread.</summary>
+    Private Sub NewBook()
+        Program.Start()
+        Program.DeleteBook(Book)
+        Forms.StartForm.GcShapeButton1.PerformClick()
+        Forms.IntroductionForm.TextBox1.Text = Book
+        Dialogs.Answer("Cancel")
+        Forms.IntroductionForm.GcShapeButton1.PerformClick()
+    End Sub
+
+    ''' <summary>A book's globals as the wizard's sizeset sets them.</summary>
     Private Sub LayOut(paper As Integer, kind As Integer, pages As Integer, perSheet As Integer, photo As Integer(), header As Integer())
         sfilename = Book : PaperType = paper : ProductKind = kind : PhotoCount = pages : PhotosPerSheet = perSheet
         PhotoX = photo(0) : PhotoY = photo(1) : PhotoWidth = photo(2) : PhotoHeight = photo(3)
         HeaderX = header(0) : HeaderY = header(1) : HeaderWidth = header(2) : HeaderHeight = header(3)
+        WritePages()
+    End Sub
+
+    ''' <summary>
+    ''' The finished pages as savelf writes them while the user turns through the spreads: page n is
+    ''' 40 + n pixels wide, the cover h.jpg 200.
+    ''' </summary>
+    Private Sub WritePages()
         Dim np1data = Path.Combine(Application.StartupPath, Book, "np1data")
         Directory.CreateDirectory(np1data)
-        For n = 0 To pages
+        For n = 0 To PhotoCount
             Using page As New Bitmap(If(n = 0, 200, 40 + n), 100)
                 page.Save(Path.Combine(np1data, If(n = 0, "h", CStr(n)) & ".jpg"), ImageFormat.Jpeg)
             End Using
@@ -39,8 +53,7 @@ Public Class OrderTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Forms.cart = Nothing
-        Forms.IntroductionForm = Nothing
-        Directory.Delete(Path.Combine(Application.StartupPath, Book), True)
+        Program.DeleteBook(Book)
         For Each pdf In Directory.GetFiles(Parent, "*.pdf")
             File.Delete(pdf)
         Next
@@ -48,35 +61,37 @@ Public Class OrderTests
 
     <Fact>
     Public Sub PreviewShowsTheSpreadsFinishedPagesWithoutTheOrderControls()
-        LayOut(2, 2, 20, 1, {143, 80, 1044, 741}, {79, 35, 1172, 831})
-        LabelPageSize = 3
-        CaptionAreaFlag = LabelPageSize
-        Forms.cart.Show()
-        rsetf = 1
-        Forms.cart.Button5.Visible = False
+        NewBook()
+        WritePages()
+        Forms.Form1.dsent.PerformClick()
 
-        Assert.Equal(44, Forms.cart.PictureBox1.Image.Width)
-        Assert.Equal(45, Forms.cart.PictureBox2.Image.Width)
-        Assert.False(Forms.cart.Button5.Visible)
+        Dim cart = Forms.cart
+        Assert.True(cart.Visible)
+        Assert.False(cart.Button5.Visible Or cart.CheckBox1.Visible Or cart.CheckBox2.Visible)
+        ' The first spread: no left page, page 1 on the right.
+        Assert.Null(cart.PictureBox1.Image)
+        Using page As New Bitmap(Path.Combine(Application.StartupPath, Book, "np1data", "1.jpg"))
+            Assert.Equal(page.Size, cart.PictureBox2.Image.Size)
+        End Using
     End Sub
 
     <Fact>
     Public Sub OrderWritesTheUploadPdfBesideTheProgramFolderInPlaceOfTheOldOnes()
-        LayOut(2, 2, 20, 1, {143, 80, 1044, 741}, {79, 35, 1172, 831})
+        NewBook()
+        WritePages()
         File.WriteAllText(Path.Combine(Parent, "old.pdf"), "")
-        rsetf = 0
-        CaptionAreaFlag = 26
-        Forms.cart.Show()
+        Forms.Form1.GcShapeButton21.PerformClick()
         Forms.cart.Button5.PerformClick()
 
-        Dim pdf = Path.Combine(Parent, Book & "B5HC20.pdf")
+        ' The wizard's first choice: small square (SS), hard cover, 20 pages, two spreads a sheet.
+        Dim pdf = Path.Combine(Parent, Book & "SSHC20.pdf")
         Assert.Equal(pdf, Forms.cart.Label10.Text.Replace("\", "/"))
         Assert.Equal({pdf}, Directory.GetFiles(Parent, "*.pdf"))
-        ' Two cover pages, then 20 pages at one spread a sheet.
-        Assert.Equal(Enumerable.Repeat(New SizeF(1329, 901), 12), PdfPages())
+        ' Two cover pages, then 20 / 4 + 1 sheets.
+        Assert.Equal(Enumerable.Repeat(New SizeF(1329, 901), 2).Concat(Enumerable.Repeat(New SizeF(901, 1329), 6)), PdfPages())
         Using document = PdfDocument.Open(pdf)
             Assert.Single(document.GetPage(1).GetImages())
-            Assert.Equal(2, document.GetPage(3).GetImages().Count())
+            Assert.Equal(4, document.GetPage(3).GetImages().Count())
         End Using
     End Sub
 
@@ -95,19 +110,21 @@ Public Class OrderTests
     End Sub
 
     ''' <summary>
-    ''' createpdf's sheet count: four pages a sheet (20 and 28 take one more), the memo pad's two
-    ''' sheets; covers only for soft, hard and ring binding; portrait sheets for A5 to the memo pad.
+    ''' createpdf's sheet count: two pages a sheet at one spread a sheet, four at two (20 and 28 take
+    ''' one more, above), the memo pad's two sheets; covers for soft, hard and ring binding but not for
+    ''' saddle stitch or the memo pad; portrait sheets from A5 to the memo pad.
     ''' </summary>
     <Theory>
-    <InlineData(4, 1, 20, 2, 6, 2)>
-    <InlineData(6, 3, 16, 2, 4, 0)>
-    <InlineData(7, 4, 20, 5, 2, 0)>
-    Public Sub CreatepdfCountsTheSheetsOfTheBooksBinding(paper As Integer, kind As Integer, pages As Integer, perSheet As Integer, sheets As Integer, covers As Integer)
-        LayOut(paper, kind, pages, perSheet, {33, 120, 835, 424}, {244, 146, 841, 609})
+    <InlineData(2, 2, 20, 1, 10, 2, False)>
+    <InlineData(6, 3, 16, 2, 4, 0, True)>
+    <InlineData(7, 4, 20, 5, 2, 0, True)>
+    Public Sub CreatepdfCountsTheSheetsOfTheBooksBinding(paper As Integer, kind As Integer, pages As Integer, perSheet As Integer, sheets As Integer, covers As Integer, portrait As Boolean)
+        LayOut(paper, kind, pages, perSheet, {143, 80, 1044, 741}, {79, 35, 1172, 831})
         booksn3 = ""
         createpdf()
 
         Assert.Equal(sheets, PageCount)
-        Assert.Equal(Enumerable.Repeat(New SizeF(1329, 901), covers).Concat(Enumerable.Repeat(New SizeF(901, 1329), sheets)), PdfPages())
+        Assert.Equal(Enumerable.Repeat(New SizeF(1329, 901), covers).Concat(
+                     Enumerable.Repeat(If(portrait, New SizeF(901, 1329), New SizeF(1329, 901)), sheets)), PdfPages())
     End Sub
 End Class
