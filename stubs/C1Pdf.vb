@@ -100,10 +100,19 @@ Namespace C1.C1Pdf
             Graphics.DrawString(text, New XFont(font.Name, font.SizeInPoints), New XSolidBrush(XColor.FromArgb(CType(brush, SolidBrush).Color.ToArgb())),
                                 New XRect(rect.X, rect.Y, rect.Width, rect.Height), XStringFormats.TopLeft)
         End Sub
-        ''' <summary>Stretches the image over rect; photos go in as JPEG, anything else as PNG.</summary>
+        ''' <summary>
+        ''' Stretches the image over rect; photos go in as JPEG (at quality 100 for ImageQuality High,
+        ''' the only quality the program asks for), anything else as PNG.
+        ''' </summary>
         Public Sub DrawImage(image As Image, rect As RectangleF, align As ContentAlignment, mode As ImageSizeModeEnum)
             Dim data As New MemoryStream()
-            image.Save(data, If(image.RawFormat.Equals(ImageFormat.Jpeg), ImageFormat.Jpeg, ImageFormat.Png))
+            If image.RawFormat.Equals(ImageFormat.Jpeg) Then
+                Dim high As New EncoderParameters(1)
+                high.Param(0) = New EncoderParameter(Encoder.Quality, 100L)
+                image.Save(data, ImageCodecInfo.GetImageEncoders().First(Function(c) c.FormatID = ImageFormat.Jpeg.Guid), high)
+            Else
+                image.Save(data, ImageFormat.Png)
+            End If
             data.Position = 0
             Graphics.DrawImage(XImage.FromStream(data), rect.X, rect.Y, rect.Width, rect.Height)
         End Sub
