@@ -12,10 +12,15 @@ Friend Module Program
         End Get
     End Property
 
-    Friend Function Start() As Mmain
+    Friend Function Start(Optional anew As Boolean = False) As Mmain
         ' As on Windows, the program runs in its own folder.
         Environment.CurrentDirectory = Application.StartupPath
         Dialogs.Reset()
+        If anew Then
+            For Each openForm In Application.OpenForms.Cast(Of Form)().ToList()
+                openForm.Close()
+            Next
+        End If
         Dim main = Forms.Mmain
         If main.Visible Then
             For Each openForm In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot main).ToList()

@@ -50,3 +50,40 @@ Public Class OpenBookTests
         Assert.Equal(1, LabelPageSize)
     End Sub
 End Class
+
+<Collection("program")>
+Public Class WizardTests
+    <Fact>
+    Public Sub NameChecksRefuseEmptyPlaceholderInvalidTrailingDotAndExistingNames()
+        Program.Start()
+        Directory.CreateDirectory(Path.Combine(Application.StartupPath, "existingbook"))
+        Forms.StartForm.GcShapeButton1.PerformClick()
+        Dim wizard = Forms.IntroductionForm
+        For Each name In {"", "zaldelin名称を入れてください。", "a/b", "book.", "existingbook"}
+            wizard.TextBox1.Text = name
+            Dialogs.Answer("OK")
+            wizard.GcShapeButton1.PerformClick()
+        Next
+        Assert.Equal({"ファイル名を付けて下さい。", "ファイル名を付けて下さい。", "ファイル名に使用できない文字が使われています。",
+                      "ファイル名の最後に　.　は利用できません。", "[existingbook]は存在します、他のファイル名をお願いします。"}, Dialogs.Messages)
+        Assert.Equal("existingbook", wizard.TextBox1.Text)
+        Assert.False(Forms.Form1.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub PricesComeFromPriceIniOrAreBuiltIn()
+        Dim priceIni = Path.Combine(Application.StartupPath, "price.ini")
+        File.WriteAllLines(priceIni, {"2026/12", "1234"})
+        Program.Start(anew:=True)
+        Forms.StartForm.GcShapeButton1.PerformClick()
+        Forms.IntroductionForm.ComboBox1.Text = "A4 (210x294 mm)"
+        Assert.Equal("\ 1234円", Forms.IntroductionForm.Label5.Text)
+        Assert.Equal("2026/12", Forms.IntroductionForm.Label23.Text)
+
+        File.Delete(priceIni)
+        Program.Start(anew:=True)
+        Forms.StartForm.GcShapeButton1.PerformClick()
+        Forms.IntroductionForm.ComboBox1.Text = "A4 (210x294 mm)"
+        Assert.Equal("\2835円", Forms.IntroductionForm.Label5.Text)
+    End Sub
+End Class
