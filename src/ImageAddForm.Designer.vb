@@ -246,6 +246,7 @@ Partial Class ImageAddForm
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "画像の追加"
         Me.TopMost = True
+        Me.MdiParent = Mmain
         CType(Me.ImageKitThumb2, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.ImageKit1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
