@@ -162,6 +162,23 @@ Public Class GtoolTests
         Assert.InRange(png.GetPixel(50, 50).R, Warm.R - 4, Warm.R + 4)
     End Sub
 
+    <Fact>
+    Public Sub SaveFromAPlacedImageRecordsTheNewImageOnThePage()
+        OpenTool("photo.jpg").GcShapeButton4.PerformClick()
+        ' As a double click on a placed image opens the tool (Form1.ImageKit3_DoubleClick).
+        GuideToolFactor = 1
+        Dim tool = Forms.gtool
+        tool.Show()
+        tool.Label5.Text = Application.StartupPath & "\" & Book & "\Gdata\photo.jpg"
+        tool.reload()
+        Dim entry = LoadGuideCount(LabelPageSize)
+        SaveBack(tool)
+        Assert.Equal(entry + 1, LoadGuideCount(LabelPageSize))
+        Assert.Equal(Path.Combine(Gdata, "photo-1.JPG"), rdata(LabelPageSize, 7, entry).Split(","c)(10))
+        Assert.False(tool.Visible)
+        GuideToolFactor = 0
+    End Sub
+
     <Theory>
     <InlineData("photo.jpg", "photo-1.JPG", "photo-2.JPG")>
     <InlineData("my-trip.jpg", "", "my-1.JPG")>
