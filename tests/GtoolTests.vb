@@ -116,6 +116,19 @@ Public Class GtoolTests
     End Sub
 
     <Fact>
+    Public Sub DisplayShowsTheImageFittedOrAtActualSize()
+        Dim tool = OpenTool("photo.jpg")
+        Dim shown = Function()
+                        Dim view As New Bitmap(tool.ImageKit1.Width, tool.ImageKit1.Height)
+                        tool.ImageKit1.DrawToBitmap(view, New Rectangle(Point.Empty, view.Size))
+                        Return view.GetPixel(500, 50)
+                    End Function
+        Assert.InRange(shown().B, Cool.B - 8, Cool.B + 8) ' fitted, the cool half reaches x = 500
+        tool.RadioButton1.Checked = True
+        Assert.Equal(tool.ImageKit1.BackColor.ToArgb(), shown().ToArgb())
+    End Sub
+
+    <Fact>
     Public Sub RectangleCutKeepsTheSelection()
         Dim tool = OpenTool("photo.jpg")
         tool.GcShapeButton6.PerformClick() ' free frame
