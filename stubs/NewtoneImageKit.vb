@@ -820,7 +820,7 @@ Namespace Newtone.ImageKit.Win
                 Return _line.Available
             End Get
             Set(value As Boolean)
-                _line.Available = value
+                _line.Visible = value
             End Set
         End Property
         Public Property ButtonMoveBackOneVisible As Boolean
@@ -838,7 +838,7 @@ Namespace Newtone.ImageKit.Win
                 Return _rectangle.Available
             End Get
             Set(value As Boolean)
-                _rectangle.Available = value
+                _rectangle.Visible = value
             End Set
         End Property
         Public Property ButtonRedoVisible As Boolean
@@ -848,7 +848,7 @@ Namespace Newtone.ImageKit.Win
                 Return _select.Available
             End Get
             Set(value As Boolean)
-                _select.Available = value
+                _select.Visible = value
             End Set
         End Property
         Public Property ButtonTextVisible As Boolean
