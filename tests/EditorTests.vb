@@ -183,6 +183,27 @@ Public Class PlacePhotoTests
         Assert.Equal(1, form.ImageKit3.Edit.NumberOfObjects)
     End Sub
 
+    <Fact>
+    Public Sub PlacedPhotoMovesWithTheMouseAndIsPutBackWhenMovedOffThePage()
+        Dim form = Editor.NewBook("movebook")
+        Editor.AddImage(Editor.Photo("red.jpg", Color.Red, 400, 300))
+        Editor.ClickThumbnail(form.Thumbnail1, 0)
+        form.RightButton1.PerformClick()
+        Dim scale = form.ImageKit3.Height / form.ImageKit3.Image.Height
+        Dim placed = Editor.Rect(Editor.Annotations("gloadt").Element("Image")).Location
+        Dim grip As New Point(CInt((placed.X + 20) * scale), CInt((placed.Y + 20) * scale))
+
+        Editor.Drag(form.ImageKit3, grip, grip + New Size(10, 10))
+        Dim moved = form.ImageKit3.Edit.SelectedObjectDrawPoints(0)
+        Assert.InRange(moved.X - placed.X, 10 / scale - 2, 10 / scale + 2)
+        Assert.InRange(moved.Y - placed.Y, 10 / scale - 2, 10 / scale + 2)
+        ' Spread 1 has no left page: a move there is taken back.
+        Dialogs.Answer("OK")
+        Editor.Drag(form.ImageKit3, grip + New Size(10, 10), New Point(20, grip.Y))
+        Assert.Single(Dialogs.Messages)
+        Assert.Equal(moved, form.ImageKit3.Edit.SelectedObjectDrawPoints(0))
+    End Sub
+
     ''' <summary>
     ''' Every slot of every layout, on the photo and the stamp tab, lies inside the guide lines on its
     ''' own page, apart from the others, and holds the photo centred in it.
