@@ -108,7 +108,7 @@ Partial Public Class Form1
                                     System.Diagnostics.Process.Start("http://www.photolab.example/qa2.html#soft_q12")
                                 End If
                             Else
-                                hB.Save(Replace(tmppath & "\" & Module1.sfilename & "\np1data\" & str1 & ".jpg", "\", "/"), _
+                                hB.Save(tmppath & "/" & Module1.sfilename & "/np1data/" & str1 & ".jpg", _
                                         myImageCodecInfo, myEncoderParameters)
                             End If
                         Else
@@ -121,7 +121,7 @@ Partial Public Class Form1
                                     System.Diagnostics.Process.Start("http://www.photolab.example/qa2.html#soft_q12")
                                 End If
                             Else
-                                hB.Save(Replace(tmppath & "\" & Module1.sfilename & "\np1data\h.jpg", "\", "/"), myImageCodecInfo, myEncoderParameters)
+                                hB.Save(tmppath & "/" & Module1.sfilename & "/np1data/h.jpg", myImageCodecInfo, myEncoderParameters)
                             End If
                         End If
                     End Using
@@ -182,7 +182,7 @@ Partial Public Class Form1
                                     System.Diagnostics.Process.Start("http://www.photolab.example/qa2.html#soft_q12")
                                 End If
                             Else
-                                hB.Save(Replace(tmppath & "\" & Module1.sfilename & "\np1data\" & str1 & ".jpg", "\", "/"), myImageCodecInfo, myEncoderParameters)
+                                hB.Save(tmppath & "/" & Module1.sfilename & "/np1data/" & str1 & ".jpg", myImageCodecInfo, myEncoderParameters)
                             End If
 
                         End If
@@ -211,7 +211,7 @@ Partial Public Class Form1
                                     System.Diagnostics.Process.Start("http://www.photolab.example/qa2.html#soft_q12")
                                 End If
                             Else
-                                hB.Save(Replace(tmppath & "\" & Module1.sfilename & "\np1data\" & str1 & ".jpg", "\", "/"), myImageCodecInfo, myEncoderParameters)
+                                hB.Save(tmppath & "/" & Module1.sfilename & "/np1data/" & str1 & ".jpg", myImageCodecInfo, myEncoderParameters)
                             End If
 
                         End If
