@@ -3,12 +3,16 @@ Imports System.Xml.Linq
 
 ''' <summary>Works the editor (Form1) as a user does: a new book from the start menu, clicks, drags.</summary>
 Friend Module Editor
-    ''' <summary>Makes a book through the wizard, in the size named as the wizard lists it, and opens the editor on it.</summary>
-    Friend Function NewBook(name As String, Optional size As String = Nothing) As taldalor.Form1
+    ''' <summary>
+    ''' Makes a book through the wizard, in the size named as the wizard lists it and with the binding of
+    ''' the wizard's radio button named, and opens the editor on it.
+    ''' </summary>
+    Friend Function NewBook(name As String, Optional size As String = Nothing, Optional binding As String = Nothing) As taldalor.Form1
         Program.Start()
         Program.DeleteBook(name)
         Forms.StartForm.GcShapeButton1.PerformClick()
         If size IsNot Nothing Then Forms.IntroductionForm.ComboBox1.Text = size
+        If binding IsNot Nothing Then CType(Forms.IntroductionForm.Controls.Find(binding, True)(0), RadioButton).Checked = True
         Forms.IntroductionForm.TextBox1.Text = name
         Dialogs.Answer("Cancel")
         Forms.IntroductionForm.GcShapeButton1.PerformClick()
