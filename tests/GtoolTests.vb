@@ -29,12 +29,7 @@ Public Class GtoolTests
 
     ''' <summary>Makes a new book, opens its editor and there the image tool, and loads photo into it.</summary>
     Private Shared Function OpenTool(photo As String) As gtool
-        Program.Start()
-        Program.DeleteBook(Book)
-        Forms.StartForm.GcShapeButton1.PerformClick()
-        Forms.IntroductionForm.TextBox1.Text = Book
-        Dialogs.Answer("Cancel")
-        Forms.IntroductionForm.GcShapeButton1.PerformClick()
+        Editor.NewBook(Book)
         Forms.Form1.GcShapeButton16.PerformClick()
         Dim tool = Forms.gtool
         Dialogs.Answer("Open", WritePhoto(photo))

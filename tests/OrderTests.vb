@@ -13,16 +13,6 @@ Public Class OrderTests
     Private Const Book As String = "orderbook"
     Private ReadOnly Parent As String = Path.GetDirectoryName(Application.StartupPath)
 
-    ''' <summary>A new book through the wizard, which opens it in Form1 on its first spread.</summary>
-    Private Sub NewBook()
-        Program.Start()
-        Program.DeleteBook(Book)
-        Forms.StartForm.GcShapeButton1.PerformClick()
-        Forms.IntroductionForm.TextBox1.Text = Book
-        Dialogs.Answer("Cancel")
-        Forms.IntroductionForm.GcShapeButton1.PerformClick()
-    End Sub
-
     ''' <summary>A book's globals as the wizard's sizeset sets them.</summary>
     Private Sub LayOut(paper As Integer, kind As Integer, pages As Integer, perSheet As Integer, photo As Integer(), header As Integer())
         sfilename = Book : PaperType = paper : ProductKind = kind : PhotoCount = pages : PhotosPerSheet = perSheet
@@ -61,7 +51,7 @@ Public Class OrderTests
 
     <Fact>
     Public Sub PreviewShowsTheSpreadsFinishedPagesWithoutTheOrderControls()
-        NewBook()
+        Editor.NewBook(Book)
         WritePages()
         Forms.Form1.dsent.PerformClick()
 
@@ -77,7 +67,7 @@ Public Class OrderTests
 
     <Fact>
     Public Sub OrderWritesTheUploadPdfBesideTheProgramFolderInPlaceOfTheOldOnes()
-        NewBook()
+        Editor.NewBook(Book)
         WritePages()
         File.WriteAllText(Path.Combine(Parent, "old.pdf"), "")
         Forms.Form1.GcShapeButton21.PerformClick()

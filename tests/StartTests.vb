@@ -30,12 +30,7 @@ End Class
 Public Class OpenBookTests
     <Fact>
     Public Sub OpenBookReadsItsNp2AndOpensTheEditorOnItsFirstSpread()
-        Program.Start()
-        Program.DeleteBook("openbook")
-        Forms.StartForm.GcShapeButton1.PerformClick()
-        Forms.IntroductionForm.TextBox1.Text = "openbook"
-        Dialogs.Answer("Cancel")
-        Forms.IntroductionForm.GcShapeButton1.PerformClick()
+        Editor.NewBook("openbook")
         Dim written = File.ReadAllLines(Path.Combine(Application.StartupPath, "openbook.np2"))
 
         Program.Start()
