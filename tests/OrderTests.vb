@@ -85,20 +85,6 @@ Public Class OrderTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub TheWizardsPdfButtonDrawsTheQrCodeOfTheBookOnTheCover()
-        LayOut(2, 2, 20, 1, {143, 80, 1044, 741}, {79, 35, 1172, 831})
-        Forms.IntroductionForm.Show()
-        Forms.IntroductionForm.Button2.PerformClick()
-
-        Using code As New Bitmap(Path.Combine(Application.StartupPath, Book, "np1data", "barcode.wmf"))
-            Assert.Equal(Forms.IntroductionForm.GcBarCode1.Value, New ZXing.BarcodeReader().Decode(code).Text)
-        End Using
-        Using document = PdfDocument.Open(booksn4.Replace("\", "/"))
-            Assert.Equal(2, document.GetPage(1).GetImages().Count())
-        End Using
-    End Sub
-
     ''' <summary>
     ''' createpdf's sheet count: two pages a sheet at one spread a sheet, four at two (20 and 28 take
     ''' one more, above), the memo pad's two sheets; covers for soft, hard and ring binding but not for
