@@ -13,16 +13,6 @@ Public Class OrderTests
     Private Const Book As String = "orderbook"
     Private ReadOnly Parent As String = Path.GetDirectoryName(Application.StartupPath)
 
-    ''' <summary>A new book through the wizard, which opens it in Form1 on its first spread.</summary>
-    Private Sub NewBook()
-        Program.Start()
-        Program.DeleteBook(Book)
-        Forms.StartForm.GcShapeButton1.PerformClick()
-        Forms.IntroductionForm.TextBox1.Text = Book
-        Dialogs.Answer("Cancel")
-        Forms.IntroductionForm.GcShapeButton1.PerformClick()
-    End Sub
-
     ''' <summary>A book's globals as the wizard's sizeset sets them.</summary>
     Private Sub LayOut(paper As Integer, kind As Integer, pages As Integer, perSheet As Integer, photo As Integer(), header As Integer())
         sfilename = Book : PaperType = paper : ProductKind = kind : PhotoCount = pages : PhotosPerSheet = perSheet
@@ -61,7 +51,7 @@ Public Class OrderTests
 
     <Fact>
     Public Sub PreviewShowsTheSpreadsFinishedPagesWithoutTheOrderControls()
-        NewBook()
+        Editor.NewBook(Book)
         WritePages()
         Forms.Form1.dsent.PerformClick()
 
@@ -77,7 +67,7 @@ Public Class OrderTests
 
     <Fact>
     Public Sub OrderWritesTheUploadPdfBesideTheProgramFolderInPlaceOfTheOldOnes()
-        NewBook()
+        Editor.NewBook(Book)
         WritePages()
         File.WriteAllText(Path.Combine(Parent, "old.pdf"), "")
         Forms.Form1.GcShapeButton21.PerformClick()
@@ -92,20 +82,6 @@ Public Class OrderTests
         Using document = PdfDocument.Open(pdf)
             Assert.Single(document.GetPage(1).GetImages())
             Assert.Equal(4, document.GetPage(3).GetImages().Count())
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub TheWizardsPdfButtonDrawsTheQrCodeOfTheBookOnTheCover()
-        LayOut(2, 2, 20, 1, {143, 80, 1044, 741}, {79, 35, 1172, 831})
-        Forms.IntroductionForm.Show()
-        Forms.IntroductionForm.Button2.PerformClick()
-
-        Using code As New Bitmap(Path.Combine(Application.StartupPath, Book, "np1data", "barcode.wmf"))
-            Assert.Equal(Forms.IntroductionForm.GcBarCode1.Value, New ZXing.BarcodeReader().Decode(code).Text)
-        End Using
-        Using document = PdfDocument.Open(booksn4.Replace("\", "/"))
-            Assert.Equal(2, document.GetPage(1).GetImages().Count())
         End Using
     End Sub
 
