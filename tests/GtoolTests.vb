@@ -70,6 +70,7 @@ Public Class GtoolTests
         Assert.Equal(loaded.R - 10, Held(tool).GetPixel(10, 10).R)
         tool.GcShapeButton1.PerformClick() ' start over
         Assert.Equal(loaded, Held(tool).GetPixel(10, 10))
+        Assert.Equal("http://www.photolab-help.example/photolab/help/manual3-1-1.html", Program.Opened(Sub() tool.GcShapeButton10.PerformClick()))
 
         tool.GcShapeButton4.PerformClick() ' back without saving
         Assert.False(tool.Visible)

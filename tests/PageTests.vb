@@ -132,6 +132,8 @@ Public Class PageTests
             Assert.Equal(New Size(400, 300), used.Size)
             Assert.Equal(New Size(300, 400), free.Size)
         End Using
+        Editor.ClickThumbnail(form.Thumbnail1, 0)
+        Assert.Equal(Editor.BookFile("menubook", "Gdata", "free.jpg"), Program.Opened(Sub() form.gpre1.PerformClick()))
     End Sub
 
     <Fact>

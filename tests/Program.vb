@@ -41,4 +41,26 @@ Friend Module Program
         If Directory.Exists(folder) Then Directory.Delete(folder, True)
         File.Delete(folder & ".np2")
     End Sub
+
+    ''' <summary>
+    ''' Runs action with a recording browser first on PATH (an xdg-open that writes what it was asked
+    ''' to open) and returns what it was asked to open.
+    ''' </summary>
+    Friend Function Opened(action As Action) As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "taldalor-browser")
+        Dim record = Path.Combine(folder, "opened")
+        Directory.CreateDirectory(folder)
+        File.Delete(record)
+        File.WriteAllText(Path.Combine(folder, "xdg-open"), "#!/bin/sh" & vbLf & "printf %s ""$1"" > " & record & ".part && mv " & record & ".part " & record & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & Path.Combine(folder, "xdg-open")).WaitForExit()
+        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(folder) Then
+            Environment.SetEnvironmentVariable("PATH", folder & ":" & Environment.GetEnvironmentVariable("PATH"))
+        End If
+        action()
+        For wait = 1 To 50
+            If File.Exists(record) Then Return File.ReadAllText(record)
+            Threading.Thread.Sleep(100)
+        Next
+        Return Nothing
+    End Function
 End Module

@@ -24,6 +24,12 @@ Public Class StartTests
         Assert.Equal(16, File.ReadAllLines(book & ".np2").Length)
         Assert.True(Forms.Form1.Visible)
     End Sub
+
+    <Fact>
+    Public Sub OrderPageGoesToTheBrowser()
+        Program.Start()
+        Assert.Equal("https://orders.photolab.example/web/login.aspx", Program.Opened(Sub() Forms.StartForm.GcShapeButton3.PerformClick()))
+    End Sub
 End Class
 
 <Collection("program")>
