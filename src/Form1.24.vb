@@ -397,13 +397,8 @@ Partial Public Class Form1
             Exit Sub
         Else
 
-            ' The file opens in whatever program Windows associates with its type. Mono on Linux
-            ' throws here instead of handing the file to xdg-open, so xdg-open gets it itself.
-            If Environment.OSVersion.Platform = PlatformID.Unix Then
-                System.Diagnostics.Process.Start("xdg-open", """" & Label14.Text.Replace("\", "/") & """")
-            Else
-                System.Diagnostics.Process.Start((Label14.Text))
-            End If
+            ' The file opens in whatever program Windows associates with its type.
+            shellopen(Label14.Text)
         End If
     End Sub
 

@@ -237,6 +237,18 @@ Module Module1
     End Sub
 
     ''' <summary>
+    ''' Opens target, a web address or a file, in the program that the system has for it. Mono on
+    ''' Linux throws in Process.Start instead of handing target to xdg-open, so xdg-open gets it there.
+    ''' </summary>
+    Sub shellopen(ByVal target As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            System.Diagnostics.Process.Start("xdg-open", """" & target.Replace("\", "/") & """")
+        Else
+            System.Diagnostics.Process.Start(target)
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Builds the upload PDF. It adds two cover pages when they apply, then PageCount content pages
     ''' of photo spreads with crop marks, photo numbers and date stamps, and saves the file in the
     ''' parent folder of the startup path.

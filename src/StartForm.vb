@@ -111,12 +111,7 @@ Public Class StartForm
     End Sub
 
     Private Sub GcShapeButton3_Click(sender As Object, e As EventArgs) Handles GcShapeButton3.Click
-        ' Mono on Linux throws here instead of handing the address to xdg-open, so xdg-open gets it itself.
-        If Environment.OSVersion.Platform = PlatformID.Unix Then
-            System.Diagnostics.Process.Start("xdg-open", "https://orders.photolab.example/web/login.aspx")
-        Else
-            System.Diagnostics.Process.Start("https://orders.photolab.example/web/login.aspx")
-        End If
+        shellopen("https://orders.photolab.example/web/login.aspx")
     End Sub
 
     Private Sub st_Load(sender As Object, e As EventArgs) Handles Me.Load

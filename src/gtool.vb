@@ -1296,12 +1296,7 @@ b2:
 
 
     Private Sub GcShapeButton10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GcShapeButton10.Click
-        ' Mono on Linux throws here instead of handing the address to xdg-open, so xdg-open gets it itself.
-        If Environment.OSVersion.Platform = PlatformID.Unix Then
-            System.Diagnostics.Process.Start("xdg-open", "http://www.photolab-help.example/photolab/help/manual3-1-1.html")
-        Else
-            System.Diagnostics.Process.Start("http://www.photolab-help.example/photolab/help/manual3-1-1.html")
-        End If
+        shellopen("http://www.photolab-help.example/photolab/help/manual3-1-1.html")
 
     End Sub
 
