@@ -447,7 +447,7 @@ Partial Public Class Form1
 
         ofd.FileName = "" 'デフォルトで表示されるファイル名を設定
         ofd.InitialDirectory = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal) '初期ディレクトリ設定
-        ofd.Filter = "BMPファイル|*.BMP|JPGファイル|*.JPG|PNGファイル|*.PNG" 'フィルター　「説明|拡張子」 を「|」で区切って指定
+        ofd.Filter = "BMPファイル|*.BMP;*.bmp|JPGファイル|*.JPG;*.jpg|PNGファイル|*.PNG;*.png" 'フィルター　「説明|拡張子」 を「|」で区切って指定
         ofd.FilterIndex = 2  'フィルター中何番目をデフォルトで表示にするか
         ofd.Title = "追加する画像ファイルを選択してください" 'タイトルを設定
         ofd.RestoreDirectory = True  'ディレクトリ最後の状況を記録する

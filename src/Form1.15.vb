@@ -52,8 +52,7 @@ Partial Public Class Form1
 
     Private Sub CheckBox7_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox7.CheckedChanged
         If CheckBox7.Checked = True Then
-            ' The spacing is set on ImageKit1, while the grid is switched on ImageKit3.
-            ImageKit1.GridSpace = System.Convert.ToDouble(8)
+            ImageKit3.GridSpace = System.Convert.ToDouble(8)
             ImageKit3.Grid = LengthUnit.Millimeter
         ElseIf CheckBox7.Checked = False Then
             ' Unchecking only hides the grid; the spacing stays as set.

@@ -192,6 +192,7 @@ Partial Public Class Form1
         ' The layout is saved before the cart opens, so the cart sees the current page's state.
         Call savelf()
         CaptionAreaFlag = LabelPageSize
+        cart.Close()
         cart.Show()
         rsetf = 1
 

@@ -102,6 +102,7 @@ Partial Public Class Form1
         rsetf = 0
         savelf()
         CaptionAreaFlag = 26
+        cart.Close()
         cart.Show()
     End Sub
 

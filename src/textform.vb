@@ -243,7 +243,7 @@ Public Class textform
             '[ファイルの種類]に表示される選択肢を指定する
             '指定しないとすべてのファイルが表示される
             ofd.Filter = _
-                "TXTファイル(*.TXT)|*.TXT"
+                "TXTファイル(*.TXT)|*.TXT;*.txt"
             '[ファイルの種類]ではじめに選択されるものを指定する
             ofd.FilterIndex = 2
             'タイトルを設定する
@@ -274,7 +274,7 @@ Public Class textform
         If (Not clipData Is Nothing) AndAlso _
         (clipData.GetDataPresent(DataFormats.Text)) Then
             ' The text goes in at the caret and replaces only the selection, not the whole box.
-            RichTextBox1.SelectedText = CStr(clipData.GetData(DataFormats.Text))
+            RichTextBox1.SelectedText = CStr(clipData.GetData(DataFormats.UnicodeText))
         End If
 
     End Sub

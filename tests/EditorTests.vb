@@ -305,6 +305,7 @@ Public Class ViewTests
                         End Function
         form.CheckBox7.Checked = True
         Assert.True(gridLines() > 5)
+        Assert.Equal(8.0, form.ImageKit3.GridSpace)
         form.CheckBox7.Checked = False
         Assert.Equal(0, gridLines())
     End Sub

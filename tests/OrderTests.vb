@@ -70,7 +70,11 @@ Public Class OrderTests
         Editor.NewBook(Book)
         WritePages()
         File.WriteAllText(Path.Combine(Parent, "old.pdf"), "")
+        ' Ordered while the preview is still open: the cart turns to the cover and its order controls.
+        Forms.Form1.dsent.PerformClick()
         Forms.Form1.GcShapeButton21.PerformClick()
+        Assert.True(Forms.cart.Button5.Visible And Forms.cart.CheckBox1.Visible And Forms.cart.CheckBox2.Visible)
+        Assert.Equal(New Size(200, 100), Forms.cart.PictureBox1.Image.Size)
         Forms.cart.Button5.PerformClick()
 
         ' The wizard's first choice: small square (SS), hard cover, 20 pages, two spreads a sheet.
@@ -83,6 +87,10 @@ Public Class OrderTests
             Assert.Single(document.GetPage(1).GetImages())
             Assert.Equal(4, document.GetPage(3).GetImages().Count())
         End Using
+        ' A second preview turns the cart back to the spread.
+        Forms.Form1.dsent.PerformClick()
+        Assert.False(Forms.cart.Button5.Visible)
+        Assert.Null(Forms.cart.PictureBox1.Image)
     End Sub
 
     ''' <summary>
