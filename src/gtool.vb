@@ -1135,6 +1135,14 @@ b2:
                 ' entry; otherwise the save only refreshes the image lists.
                 If GuideToolFactor = 1 Then
                     Me.Cursor = Cursors.WaitCursor
+                    ' Opened on a photo of the page, not on a layer: the photo's box gives Label7's
+                    ' fields as a layer's entry gives them.
+                    Dim onPage As Boolean = Label7.Text = "" And Form1.ImageKit3.Edit.SelectedObjectKind = Newtone.ImageKit.Win.KindOfEdit.kindOfGraphic
+                    If onPage Then
+                        GuideMargin = Form1.ImageKit3.Image.Height / Form1.ImageKit3.Height
+                        Dim box As Point() = Form1.ImageKit3.Edit.SelectedObjectDrawPoints
+                        Label7.Text = (box(0).X / GuideMargin) & "," & (box(0).Y / GuideMargin) & "," & ((box(1).X - box(0).X) / GuideMargin) & "," & ((box(1).Y - box(0).Y) / GuideMargin)
+                    End If
 
                     ' Same parsing as the cancel path above: fields land in slots 1 to 20 and a
                     ' 21st field throws.
@@ -1216,6 +1224,20 @@ b2:
                     ' Must follow the rdata write; raising the count first would leave an empty
                     ' slot and shift the entry one place.
                     LoadGuideCount(LabelPageSize) = LoadGuideCount(LabelPageSize) + 1 'データの数を一つ足す
+
+                    ' On the page, the saved image takes the place of the photo that was double-clicked.
+                    If onPage Then
+                        Form1.ImageKit3.Edit.DeleteSelectedObjects()
+                        Dim sr As New IO.StreamWriter(stmp & "\gloadt", False, System.Text.Encoding.UTF8)
+                        sr.WriteLine("<?xml version='1.0' encoding='utf-8' standalone='yes'?>")
+                        sr.WriteLine("<EditObjects><Image><bymethod>False</bymethod>")
+                        sr.WriteLine("<rect_left>" & Math.Round(LoadTempImageArray(1) * GuideMargin) & "</rect_left><rect_top>" & Math.Round(LoadTempImageArray(2) * GuideMargin) & "</rect_top>")
+                        sr.WriteLine("<rect_right>" & Math.Round(LoadTempImageArray(1) * GuideMargin + LoadTempImageArray(3)) & "</rect_right><rect_bottom>" & Math.Round(LoadTempImageArray(2) * GuideMargin + LoadTempImageArray(4)) & "</rect_bottom>")
+                        sr.WriteLine("<penwidth>1</penwidth><angle>0</angle><image_filename>" & LoadTempImageArray(11) & "</image_filename></Image></EditObjects>")
+                        sr.Close()
+                        Form1.ImageKit3.Edit.AnnotationFileName = stmp & "\gloadt"
+                        Form1.ImageKit3.Edit.LoadAnnotationFile()
+                    End If
 
                     ReDim LoadTempImageArray(20)
                     ' Writes the layout and reloads through loaddeta2; the cancel path above

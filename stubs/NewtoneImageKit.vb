@@ -1,8 +1,8 @@
 ' Stand-in for Newtone ImageKit.NET (ImageKit, Thumbnail, IkToolBar; commercial, not to be had here).
 ' Only the members that taldalor calls, with System.Drawing: the ImageKit loads, resizes, shows and
 ' saves one image and holds the objects of an annotation file (<EditObjects>) on it, which the mouse
-' selects and moves and the IkToolBar's line and rectangle tools draw; the Thumbnail lists and shows
-' the images of a folder. The controls draw what they hold plainly.
+' selects and moves and the IkToolBar's tools draw, delete, reorder and restyle; the Thumbnail lists
+' and shows the images of a folder. The controls draw what they hold plainly.
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Imaging
 Imports System.Xml.Linq
@@ -33,6 +33,7 @@ Namespace Newtone.ImageKit.Win
         kindOfGraphic
         kindOfLine
         kindOfRectangle
+        kindOfEllipse
     End Enum
     Public Enum LengthUnit
         None
@@ -114,7 +115,8 @@ Namespace Newtone.ImageKit.Win
 
     ''' <summary>
     ''' One object of an annotation file, in image pixels: an image file stretched over its rectangle,
-    ''' a text from its top left corner, a line from (Left, Top) to (Right, Bottom), or a rectangle.
+    ''' a text from its top left corner, a line from (Left, Top) to (Right, Bottom), a rectangle or an
+    ''' ellipse.
     ''' </summary>
     Friend Class EditObject
         Public Kind As KindOfEdit
@@ -129,7 +131,7 @@ Namespace Newtone.ImageKit.Win
 
         Private Shared ReadOnly Tags As New Dictionary(Of String, KindOfEdit) From {
             {"Image", KindOfEdit.kindOfGraphic}, {"Text", KindOfEdit.kindOfText},
-            {"Line", KindOfEdit.kindOfLine}, {"Rectangle", KindOfEdit.kindOfRectangle}}
+            {"Line", KindOfEdit.kindOfLine}, {"Rectangle", KindOfEdit.kindOfRectangle}, {"Ellipse", KindOfEdit.kindOfEllipse}}
         Private Shared ReadOnly Measure As Graphics = Graphics.FromImage(New Bitmap(1, 1))
 
         Public Function Clone() As EditObject
@@ -177,6 +179,9 @@ Namespace Newtone.ImageKit.Win
                     Case KindOfEdit.kindOfRectangle
                         If Fill Then g.FillRectangle(back, Bounds)
                         g.DrawRectangle(pen, Bounds)
+                    Case KindOfEdit.kindOfEllipse
+                        If Fill Then g.FillEllipse(back, Bounds)
+                        g.DrawEllipse(pen, Bounds)
                 End Select
             End Using
         End Sub
@@ -235,12 +240,15 @@ Namespace Newtone.ImageKit.Win
         End Function
     End Class
 
-    ''' <summary>The objects on the ImageKit's image, their annotation file and the selected one.</summary>
+    ''' <summary>The objects on the ImageKit's image, their annotation file and the selected ones.</summary>
     Public Class ImageKitEdit
         Private ReadOnly _owner As ImageKit
         Friend ReadOnly Objects As New List(Of EditObject)
-        Friend Selected As EditObject
+        Friend ReadOnly Selection As New List(Of EditObject)
+        ''' <summary>With the multi-select tool, a click adds an object to the selection.</summary>
+        Friend MultiSelect As Boolean
         Private ReadOnly _undo As New List(Of List(Of EditObject))
+        Private ReadOnly _redo As New List(Of List(Of EditObject))
         Private ReadOnly _images As New Dictionary(Of String, Image)
 
         Friend Sub New(owner As ImageKit)
@@ -258,6 +266,17 @@ Namespace Newtone.ImageKit.Win
         Public Property BackColor As Color = Color.White
         Public Property ForeColor As Color = Color.Black
         Public Property PenWidth As Integer = 1
+
+        ''' <summary>The object that the SelectedObject members read: the one selected last.</summary>
+        Friend Property Selected As EditObject
+            Get
+                Return Selection.LastOrDefault()
+            End Get
+            Set(value As EditObject)
+                Selection.Clear()
+                If value IsNot Nothing Then Selection.Add(value)
+            End Set
+        End Property
 
         Public ReadOnly Property NumberOfObjects As Integer
             Get
@@ -332,11 +351,12 @@ Namespace Newtone.ImageKit.Win
             End Get
         End Property
 
-        ''' <summary>Also forgets what Undo could bring back.</summary>
+        ''' <summary>Also forgets what Undo and Redo could bring back.</summary>
         Public Sub ClearAllObjects()
             Objects.Clear()
             Selected = Nothing
             _undo.Clear()
+            _redo.Clear()
             _owner.Invalidate()
         End Sub
 
@@ -388,23 +408,92 @@ Namespace Newtone.ImageKit.Win
             _owner.Invalidate()
         End Sub
 
-        ''' <summary>The vendor's property dialog is not rebuilt.</summary>
+        ''' <summary>A plain dialog for the pen width, colours and fill of the selected objects.</summary>
         Public Sub ShowPropertyDialog()
+            If Selected Is Nothing Then Exit Sub
+            Using dialog As New PropertyDialog(Selected)
+                If dialog.ShowDialog(_owner.FindForm()) = DialogResult.OK Then
+                    SetStyle(Sub(o)
+                                 o.PenWidth = CInt(dialog.PenWidthBox.Value)
+                                 o.ForeColor = dialog.ForeColorButton.BackColor
+                                 o.BackColor = dialog.BackColorButton.BackColor
+                                 o.Fill = dialog.FillBox.Checked
+                             End Sub)
+                End If
+            End Using
+        End Sub
+
+        ''' <summary>Changes the selected objects other than images, which keep no pen or colours.</summary>
+        Friend Sub SetStyle(change As Action(Of EditObject))
+            If Selection.Count = 0 Then Exit Sub
+            KeepForUndo()
+            For Each o In Selection.Where(Function(s) s.Kind <> KindOfEdit.kindOfGraphic)
+                change(o)
+            Next
+            _owner.Invalidate()
         End Sub
 
         ''' <summary>Keeps the objects as they are before a change that Undo takes back.</summary>
         Friend Sub KeepForUndo()
             _undo.Add(Objects.Select(Function(o) o.Clone()).ToList())
             If UndoMax > 0 AndAlso _undo.Count > UndoMax Then _undo.RemoveAt(0)
+            _redo.Clear()
         End Sub
 
         Public Sub Undo()
-            If _undo.Count = 0 Then Exit Sub
-            Dim index = Objects.IndexOf(Selected)
+            StepBack(_undo, _redo)
+        End Sub
+
+        Friend Sub Redo()
+            StepBack(_redo, _undo)
+        End Sub
+
+        ''' <summary>Puts back the last state of one list and keeps the present one in the other; the same places stay selected.</summary>
+        Private Sub StepBack(from As List(Of List(Of EditObject)), keep As List(Of List(Of EditObject)))
+            If from.Count = 0 Then Exit Sub
+            Dim indexes = Selection.Select(Function(o) Objects.IndexOf(o)).ToList()
+            keep.Add(Objects.ToList())
             Objects.Clear()
-            Objects.AddRange(_undo.Last())
-            _undo.RemoveAt(_undo.Count - 1)
-            Selected = If(index >= 0 AndAlso index < Objects.Count, Objects(index), Nothing)
+            Objects.AddRange(from.Last())
+            from.RemoveAt(from.Count - 1)
+            Selection.Clear()
+            Selection.AddRange(indexes.Where(Function(i) i >= 0 AndAlso i < Objects.Count).Select(Function(i) Objects(i)))
+            _owner.Invalidate()
+        End Sub
+
+        Public Sub DeleteSelectedObjects()
+            If Selection.Count = 0 Then Exit Sub
+            KeepForUndo()
+            Objects.RemoveAll(Function(o) Selection.Contains(o))
+            Selection.Clear()
+            _owner.Invalidate()
+        End Sub
+
+        Friend Sub SelectAll()
+            Selection.Clear()
+            Selection.AddRange(Objects)
+            _owner.Invalidate()
+        End Sub
+
+        ''' <summary>
+        ''' Moves the selected objects in the drawing order: to the top (forward) or the bottom, or
+        ''' one place up or down, past an object that is not selected.
+        ''' </summary>
+        Friend Sub MoveSelection(forward As Boolean, toEnd As Boolean)
+            If Selection.Count = 0 Then Exit Sub
+            KeepForUndo()
+            If toEnd Then
+                Dim moved = Objects.Where(Function(o) Selection.Contains(o)).ToList()
+                Objects.RemoveAll(Function(o) Selection.Contains(o))
+                Objects.InsertRange(If(forward, Objects.Count, 0), moved)
+            Else
+                Dim pairs = Enumerable.Range(0, Math.Max(Objects.Count - 1, 0))
+                For Each i In If(forward, pairs.Reverse(), pairs)
+                    If Selection.Contains(Objects(If(forward, i, i + 1))) AndAlso Not Selection.Contains(Objects(If(forward, i + 1, i))) Then
+                        Objects.Reverse(i, 2)
+                    End If
+                Next
+            End If
             _owner.Invalidate()
         End Sub
 
@@ -553,12 +642,11 @@ Namespace Newtone.ImageKit.Win
                         Next
                     End Using
                 End If
-                If Edit.Selected IsNot Nothing Then
-                    Dim b = Edit.Selected.Bounds
-                    Using pen As New Pen(Color.Blue) With {.DashStyle = DashStyle.Dash}
+                Using pen As New Pen(Color.Blue) With {.DashStyle = DashStyle.Dash}
+                    For Each b In Edit.Selection.Select(Function(o) o.Bounds)
                         g.DrawRectangle(pen, b.X * scale - 2, b.Y * scale - 2, b.Width * scale + 4, b.Height * scale + 4)
-                    End Using
-                End If
+                    Next
+                End Using
             End If
             MyBase.OnPaint(e)
         End Sub
@@ -566,17 +654,23 @@ Namespace Newtone.ImageKit.Win
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             If Edit.EditEnable AndAlso e.Button = MouseButtons.Left AndAlso _image IsNot Nothing Then
                 Dim p = ToImage(e.Location)
-                If Edit.EditKind = KindOfEdit.kindOfLine OrElse Edit.EditKind = KindOfEdit.kindOfRectangle Then
+                If {KindOfEdit.kindOfLine, KindOfEdit.kindOfRectangle, KindOfEdit.kindOfEllipse}.Contains(Edit.EditKind) Then
                     Edit.KeepForUndo()
                     _drawing = New EditObject With {.Kind = Edit.EditKind, .Left = p.X, .Top = p.Y, .Right = p.X, .Bottom = p.Y,
                         .PenWidth = Edit.PenWidth, .ForeColor = Edit.ForeColor, .BackColor = Edit.BackColor, .Fill = Edit.Fill}
                     Edit.Objects.Add(_drawing)
                     Edit.Selected = _drawing
                 Else
-                    ' The topmost object under the mouse, its line widths included.
-                    Edit.Selected = Edit.Objects.LastOrDefault(
+                    ' The topmost object under the mouse, its line widths included. A click on a selected
+                    ' object keeps the selection, to move it whole; multi-select adds to it.
+                    Dim hit = Edit.Objects.LastOrDefault(
                         Function(o) Rectangle.Inflate(o.Bounds, o.PenWidth \ 2 + 5, o.PenWidth \ 2 + 5).Contains(p))
-                    If Edit.Selected IsNot Nothing Then
+                    If hit Is Nothing OrElse Not Edit.MultiSelect Then
+                        If Not Edit.Selection.Contains(hit) Then Edit.Selected = hit
+                    ElseIf Not Edit.Selection.Contains(hit) Then
+                        Edit.Selection.Add(hit)
+                    End If
+                    If hit IsNot Nothing Then
                         Edit.KeepForUndo()
                         _moveFrom = p
                     End If
@@ -593,7 +687,9 @@ Namespace Newtone.ImageKit.Win
                     _drawing.Right = p.X
                     _drawing.Bottom = p.Y
                 Else
-                    Edit.Selected.Offset(p.X - _moveFrom.Value.X, p.Y - _moveFrom.Value.Y)
+                    For Each o In Edit.Selection
+                        o.Offset(p.X - _moveFrom.Value.X, p.Y - _moveFrom.Value.Y)
+                    Next
                     _moveFrom = p
                 End If
                 Invalidate()
@@ -776,44 +872,167 @@ Namespace Newtone.ImageKit.Win
     End Class
 
     ''' <summary>
-    ''' The annotation toolbar of TargetImageKit. Of its tools, select, line and rectangle are here:
-    ''' each sets the target's Edit.EditKind, so that a drag on it selects or draws with its pen.
+    ''' The annotation toolbar of TargetImageKit, its tools under short captions: select, multi-select
+    ''' and select all; delete, undo and redo; the four drawing-order tools; the property dialog; line,
+    ''' rectangle and ellipse, which set the target's Edit.EditKind so that a drag on it draws; fill,
+    ''' the two colours and the pen width box, which set the pen of what is drawn next and of the
+    ''' selected objects. A tool shows until its Visible property hides it.
     ''' </summary>
     Public Class IkToolBar
         Inherits ToolStrip
-        Private ReadOnly _select As New ToolStripButton("選択") With {.Available = False}
-        Private ReadOnly _line As New ToolStripButton("直線") With {.Available = False}
-        Private ReadOnly _rectangle As New ToolStripButton("四角形") With {.Available = False}
+        Private ReadOnly _select As New ToolStripButton("選択")
+        Private ReadOnly _multiSelect As New ToolStripButton("複数")
+        Private ReadOnly _selectAll As New ToolStripButton("全て")
+        Private ReadOnly _delete As New ToolStripButton("削除")
+        Private ReadOnly _undo As New ToolStripButton("戻す")
+        Private ReadOnly _redo As New ToolStripButton("進む")
+        Private ReadOnly _moveToFront As New ToolStripButton("最前")
+        Private ReadOnly _moveToBack As New ToolStripButton("最後")
+        Private ReadOnly _moveForwardOne As New ToolStripButton("前へ")
+        Private ReadOnly _moveBackOne As New ToolStripButton("後へ")
+        Private ReadOnly _properties As New ToolStripButton("設定")
+        Private ReadOnly _line As New ToolStripButton("直線")
+        Private ReadOnly _rectangle As New ToolStripButton("四角形")
+        Private ReadOnly _ellipse As New ToolStripButton("楕円")
+        Private ReadOnly _fill As New ToolStripButton("塗りつぶし") With {.CheckOnClick = True}
+        Private ReadOnly _foreColor As New ToolStripButton("線の色")
+        Private ReadOnly _backColor As New ToolStripButton("塗りの色")
+        Private ReadOnly _penWidthLabel As New ToolStripLabel()
+        Private ReadOnly _penWidth As New NumericUpDown With {.Minimum = 1, .Maximum = 500, .Width = 60}
+        Private ReadOnly _penWidthBox As ToolStripControlHost
+        Private _showingPen As Boolean
+
         Public Sub New()
             MyBase.New()
-            Items.AddRange({_select, _line, _rectangle})
-            AddHandler _select.Click, Sub() UseTool(KindOfEdit.NoneEdit)
-            AddHandler _line.Click, Sub() UseTool(KindOfEdit.kindOfLine)
-            AddHandler _rectangle.Click, Sub() UseTool(KindOfEdit.kindOfRectangle)
+            _penWidthBox = New ToolStripControlHost(_penWidth)
+            Items.AddRange({_select, _multiSelect, _selectAll, _delete, _undo, _redo, _moveToFront, _moveToBack, _moveForwardOne, _moveBackOne,
+                            _properties, _line, _rectangle, _ellipse, _fill, _foreColor, _backColor, _penWidthLabel, _penWidthBox})
+            AddHandler _select.Click, Sub() UseTool(KindOfEdit.NoneEdit, False)
+            AddHandler _multiSelect.Click, Sub() UseTool(KindOfEdit.NoneEdit, True)
+            AddHandler _line.Click, Sub() UseTool(KindOfEdit.kindOfLine, False)
+            AddHandler _rectangle.Click, Sub() UseTool(KindOfEdit.kindOfRectangle, False)
+            AddHandler _ellipse.Click, Sub() UseTool(KindOfEdit.kindOfEllipse, False)
+            AddHandler _selectAll.Click, Sub() TargetImageKit?.Edit.SelectAll()
+            AddHandler _delete.Click, Sub() TargetImageKit?.Edit.DeleteSelectedObjects()
+            AddHandler _undo.Click, Sub() TargetImageKit?.Edit.Undo()
+            AddHandler _redo.Click, Sub() TargetImageKit?.Edit.Redo()
+            AddHandler _moveToFront.Click, Sub() TargetImageKit?.Edit.MoveSelection(True, True)
+            AddHandler _moveToBack.Click, Sub() TargetImageKit?.Edit.MoveSelection(False, True)
+            AddHandler _moveForwardOne.Click, Sub() TargetImageKit?.Edit.MoveSelection(True, False)
+            AddHandler _moveBackOne.Click, Sub() TargetImageKit?.Edit.MoveSelection(False, False)
+            AddHandler _properties.Click, Sub() TargetImageKit?.Edit.ShowPropertyDialog()
+            AddHandler _foreColor.Click, Sub() PickColor(True)
+            AddHandler _backColor.Click, Sub() PickColor(False)
+            AddHandler _fill.Click, Sub() SetPen(Sub(edit) edit.Fill = _fill.Checked, Sub(o) o.Fill = _fill.Checked)
+            AddHandler _penWidth.ValueChanged, Sub()
+                                                   If Not _showingPen Then SetPen(Sub(edit) edit.PenWidth = CInt(_penWidth.Value), Sub(o) o.PenWidth = CInt(_penWidth.Value))
+                                               End Sub
         End Sub
 
-        Private Sub UseTool(kind As KindOfEdit)
-            If TargetImageKit IsNot Nothing Then TargetImageKit.Edit.EditKind = kind
+        Private Sub UseTool(kind As KindOfEdit, multiSelect As Boolean)
+            If TargetImageKit Is Nothing Then Exit Sub
+            TargetImageKit.Edit.EditKind = kind
+            TargetImageKit.Edit.MultiSelect = multiSelect
+        End Sub
+
+        ''' <summary>Sets the target's pen for what is drawn next, and that of its selected objects.</summary>
+        Private Sub SetPen(pen As Action(Of ImageKitEdit), change As Action(Of EditObject))
+            If TargetImageKit Is Nothing Then Exit Sub
+            pen(TargetImageKit.Edit)
+            TargetImageKit.Edit.SetStyle(change)
+        End Sub
+
+        Private Sub PickColor(fore As Boolean)
+            If TargetImageKit Is Nothing Then Exit Sub
+            Using dialog As New ColorDialog With {.Color = If(fore, TargetImageKit.Edit.ForeColor, TargetImageKit.Edit.BackColor)}
+                If dialog.ShowDialog(FindForm()) <> DialogResult.OK Then Exit Sub
+                If fore Then
+                    SetPen(Sub(edit) edit.ForeColor = dialog.Color, Sub(o) o.ForeColor = dialog.Color)
+                Else
+                    SetPen(Sub(edit) edit.BackColor = dialog.Color, Sub(o) o.BackColor = dialog.Color)
+                End If
+            End Using
+        End Sub
+
+        ''' <summary>The pen width box and the fill button show the target's pen when the toolbar shows.</summary>
+        Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+            If TargetImageKit IsNot Nothing Then
+                _showingPen = True
+                _penWidth.Value = Math.Min(Math.Max(TargetImageKit.Edit.PenWidth, _penWidth.Minimum), _penWidth.Maximum)
+                _fill.Checked = TargetImageKit.Edit.Fill
+                _showingPen = False
+            End If
+            MyBase.OnVisibleChanged(e)
         End Sub
 
         Public Property AnnotationFileExtension As String
         Public Property AnnotationFilePath As String
         Public Property ButtonSize As ToolBarButtonSize
         Public Property PenWidthLabelText As String
+            Get
+                Return _penWidthLabel.Text
+            End Get
+            Set(value As String)
+                _penWidthLabel.Text = value
+            End Set
+        End Property
         Public Property SettingsForEachImageKit As Boolean
         Public Property TargetImageKit As ImageKit
         Public Property PenWidthBoxVisible As Boolean
+            Get
+                Return _penWidthBox.Available
+            End Get
+            Set(value As Boolean)
+                _penWidthLabel.Visible = value
+                _penWidthBox.Visible = value
+            End Set
+        End Property
         Public Property ButtonAnnotationFileGroupVisible As Boolean
         Public Property ButtonBackColorVisible As Boolean
+            Get
+                Return _backColor.Available
+            End Get
+            Set(value As Boolean)
+                _backColor.Visible = value
+            End Set
+        End Property
         Public Property ButtonClearAllVisible As Boolean
         Public Property ButtonCopyVisible As Boolean
         Public Property ButtonDeleteVisible As Boolean
+            Get
+                Return _delete.Available
+            End Get
+            Set(value As Boolean)
+                _delete.Visible = value
+            End Set
+        End Property
         Public Property ButtonEllipseVisible As Boolean
+            Get
+                Return _ellipse.Available
+            End Get
+            Set(value As Boolean)
+                _ellipse.Visible = value
+            End Set
+        End Property
         Public Property ButtonEmbedVisible As Boolean
         Public Property ButtonFileGroupVisible As Boolean
         Public Property ButtonFillVisible As Boolean
+            Get
+                Return _fill.Available
+            End Get
+            Set(value As Boolean)
+                _fill.Visible = value
+            End Set
+        End Property
         Public Property ButtonFontVisible As Boolean
         Public Property ButtonForeColorVisible As Boolean
+            Get
+                Return _foreColor.Available
+            End Get
+            Set(value As Boolean)
+                _foreColor.Visible = value
+            End Set
+        End Property
         Public Property ButtonImageVisible As Boolean
         Public Property ButtonLineVisible As Boolean
             Get
@@ -824,15 +1043,57 @@ Namespace Newtone.ImageKit.Win
             End Set
         End Property
         Public Property ButtonMoveBackOneVisible As Boolean
+            Get
+                Return _moveBackOne.Available
+            End Get
+            Set(value As Boolean)
+                _moveBackOne.Visible = value
+            End Set
+        End Property
         Public Property ButtonMoveForwardOneVisible As Boolean
+            Get
+                Return _moveForwardOne.Available
+            End Get
+            Set(value As Boolean)
+                _moveForwardOne.Visible = value
+            End Set
+        End Property
         Public Property ButtonMoveToBackVisible As Boolean
+            Get
+                Return _moveToBack.Available
+            End Get
+            Set(value As Boolean)
+                _moveToBack.Visible = value
+            End Set
+        End Property
         Public Property ButtonMoveToFrontVisible As Boolean
+            Get
+                Return _moveToFront.Available
+            End Get
+            Set(value As Boolean)
+                _moveToFront.Visible = value
+            End Set
+        End Property
         Public Property ButtonMultiSelectVisible As Boolean
+            Get
+                Return _multiSelect.Available
+            End Get
+            Set(value As Boolean)
+                _multiSelect.Visible = value
+            End Set
+        End Property
         Public Property ButtonPasteVisible As Boolean
         Public Property ButtonPenVisible As Boolean
         Public Property ButtonPolygonVisible As Boolean
         Public Property ButtonPolylineVisible As Boolean
         Public Property ButtonPropertiesVisible As Boolean
+            Get
+                Return _properties.Available
+            End Get
+            Set(value As Boolean)
+                _properties.Visible = value
+            End Set
+        End Property
         Public Property ButtonRectangleVisible As Boolean
             Get
                 Return _rectangle.Available
@@ -842,7 +1103,21 @@ Namespace Newtone.ImageKit.Win
             End Set
         End Property
         Public Property ButtonRedoVisible As Boolean
+            Get
+                Return _redo.Available
+            End Get
+            Set(value As Boolean)
+                _redo.Visible = value
+            End Set
+        End Property
         Public Property ButtonSelectAllVisible As Boolean
+            Get
+                Return _selectAll.Available
+            End Get
+            Set(value As Boolean)
+                _selectAll.Visible = value
+            End Set
+        End Property
         Public Property ButtonSelectVisible As Boolean
             Get
                 Return _select.Available
@@ -853,5 +1128,47 @@ Namespace Newtone.ImageKit.Win
         End Property
         Public Property ButtonTextVisible As Boolean
         Public Property ButtonUndoVisible As Boolean
+            Get
+                Return _undo.Available
+            End Get
+            Set(value As Boolean)
+                _undo.Visible = value
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>The pen width, colours and fill of the selected object, for ImageKitEdit.ShowPropertyDialog.</summary>
+    Friend Class PropertyDialog
+        Inherits Form
+        Friend ReadOnly PenWidthBox As New NumericUpDown With {.Minimum = 1, .Maximum = 500, .Location = New Point(100, 12)}
+        Friend ReadOnly ForeColorButton As New Button With {.Location = New Point(100, 44), .FlatStyle = FlatStyle.Flat}
+        Friend ReadOnly BackColorButton As New Button With {.Location = New Point(100, 76), .FlatStyle = FlatStyle.Flat}
+        Friend ReadOnly FillBox As New CheckBox With {.Text = "塗りつぶし", .Location = New Point(12, 108), .AutoSize = True}
+
+        Public Sub New(o As EditObject)
+            Text = "プロパティ"
+            FormBorderStyle = FormBorderStyle.FixedDialog
+            StartPosition = FormStartPosition.CenterParent
+            ClientSize = New Size(240, 176)
+            PenWidthBox.Value = Math.Min(Math.Max(o.PenWidth, PenWidthBox.Minimum), PenWidthBox.Maximum)
+            ForeColorButton.BackColor = o.ForeColor
+            BackColorButton.BackColor = o.BackColor
+            FillBox.Checked = o.Fill
+            Dim ok As New Button With {.Text = "OK", .DialogResult = DialogResult.OK, .Location = New Point(12, 140)}
+            Dim cancel As New Button With {.Text = "キャンセル", .DialogResult = DialogResult.Cancel, .Location = New Point(100, 140)}
+            AcceptButton = ok
+            CancelButton = cancel
+            Controls.AddRange({New Label With {.Text = "ペン太さ", .Location = New Point(12, 14), .AutoSize = True}, PenWidthBox,
+                               New Label With {.Text = "線の色", .Location = New Point(12, 48), .AutoSize = True}, ForeColorButton,
+                               New Label With {.Text = "塗りの色", .Location = New Point(12, 80), .AutoSize = True}, BackColorButton, FillBox, ok, cancel})
+            For Each swatch In {ForeColorButton, BackColorButton}
+                Dim button = swatch
+                AddHandler button.Click, Sub()
+                                             Using dialog As New ColorDialog With {.Color = button.BackColor}
+                                                 If dialog.ShowDialog(Me) = DialogResult.OK Then button.BackColor = dialog.Color
+                                             End Using
+                                         End Sub
+            Next
+        End Sub
     End Class
 End Namespace

@@ -2,12 +2,12 @@ Imports System.Collections.Generic
 Imports System.Reflection
 
 ''' <summary>
-''' Answers the modal dialogs that the program opens (Mono's own message box and file dialog forms)
-''' from a timer that ticks inside their loops, in the order they were queued. A dialog left without
+''' Answers the modal dialogs that the program opens (Mono's own message box, file and colour dialog
+''' forms, the ImageKit stand-in's property dialog) from a timer that ticks inside their loops, in the order they were queued. A dialog left without
 ''' an answer is closed after a few seconds, so that a test fails instead of hanging.
 ''' </summary>
 Friend Module Dialogs
-    Private ReadOnly Answers As New Queue(Of String())
+    Private ReadOnly Answers As New Queue(Of Tuple(Of String, String, Action(Of Form)))
     Private WithEvents Ticker As New Timer With {.Interval = 100}
     Private _unansweredTicks As Integer
     Private _fileDialogTicks As Integer
@@ -17,11 +17,19 @@ Friend Module Dialogs
 
     ''' <summary>
     ''' Queues an answer for the next dialog: the button with this text ("OK", "Yes", "No", "Cancel",
-    ''' "Open", "Save"), after typing fileName into a file dialog's name box.
+    ''' "Open", "Save"), after typing fileName into a file dialog's name box and filling it in.
     ''' </summary>
-    Friend Sub Answer(button As String, Optional fileName As String = Nothing)
-        Answers.Enqueue({button, fileName})
+    Friend Sub Answer(button As String, Optional fileName As String = Nothing, Optional fill As Action(Of Form) = Nothing)
+        Answers.Enqueue(Tuple.Create(button, fileName, fill))
     End Sub
+
+    ''' <summary>Picks a colour of the colour dialog's base colours.</summary>
+    Friend Function Swatch(colour As Color) As Action(Of Form)
+        Return Sub(dialog) Editor.Raise(AllControls(dialog).First(
+            Function(c) c.GetType().Name = "SmallColorControl" AndAlso
+                        CType(c.GetType().GetField("internalcolor", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(c), Color).ToArgb() = colour.ToArgb()),
+            "OnClick", EventArgs.Empty)
+    End Function
 
     ''' <summary>Forgets unused answers and the recorded messages.</summary>
     Friend Sub Reset()
@@ -30,7 +38,7 @@ Friend Module Dialogs
         Ticker.Start()
     End Sub
 
-    Private Iterator Function AllControls(parent As Control) As IEnumerable(Of Control)
+    Friend Iterator Function AllControls(parent As Control) As IEnumerable(Of Control)
         For Each child As Control In parent.Controls
             Yield child
             For Each grandChild In AllControls(child)
@@ -41,7 +49,7 @@ Friend Module Dialogs
 
     Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
         Dim dialog = Application.OpenForms.Cast(Of Form)().LastOrDefault(
-            Function(f) f.Modal AndAlso f.Visible AndAlso (f.GetType().Name = "MessageBoxForm" OrElse f.GetType().Name = "DialogForm"))
+            Function(f) f.Modal AndAlso f.Visible AndAlso {"MessageBoxForm", "DialogForm", "PropertyDialog"}.Contains(f.GetType().Name))
         If dialog Is Nothing Then Exit Sub
         Dim text = ""
         If dialog.GetType().Name = "MessageBoxForm" Then
@@ -65,9 +73,10 @@ Friend Module Dialogs
         _fileDialogTicks = 0
         Dim answer = Answers.Dequeue()
         If dialog.GetType().Name = "MessageBoxForm" Then Messages.Add(text)
-        If answer(1) IsNot Nothing Then
-            AllControls(dialog).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = answer(1)
+        If answer.Item2 IsNot Nothing Then
+            AllControls(dialog).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = answer.Item2
         End If
-        buttons.First(Function(b) b.Text = answer(0)).PerformClick()
+        answer.Item3?.Invoke(dialog)
+        buttons.First(Function(b) b.Text = answer.Item1).PerformClick()
     End Sub
 End Module

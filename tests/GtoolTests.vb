@@ -172,20 +172,33 @@ Public Class GtoolTests
     End Sub
 
     <Fact>
-    Public Sub SaveFromAPlacedImageRecordsTheNewImageOnThePage()
-        OpenTool("photo.jpg").GcShapeButton4.PerformClick()
-        ' As a double click on a placed image opens the tool (Form1.ImageKit3_DoubleClick).
-        GuideToolFactor = 1
+    Public Sub SaveFromAPlacedPhotoPutsTheSavedImageInItsPlace()
+        Dim form = Editor.NewBook(Book)
+        Editor.AddImage(Editor.Photo("red.jpg", Color.Red, 1600, 1200))
+        Editor.ClickThumbnail(form.Thumbnail1, 0)
+        form.RightButton1.PerformClick()
+        form.ImageKit3.Edit.SelectObject(1)
+        Dim placed = form.ImageKit3.Edit.SelectedObjectDrawPoints
+        Editor.Raise(form.ImageKit3, "OnDoubleClick", EventArgs.Empty)
         Dim tool = Forms.gtool
-        tool.Show()
-        tool.Label5.Text = Application.StartupPath & "\" & Book & "\Gdata\photo.jpg"
-        tool.reload()
+        Assert.Equal(Path.Combine(Gdata, "red.jpg"), tool.Label5.Text.Replace("\", "/"))
+        tool.GcShapeButton6.PerformClick() ' free frame
+        tool.ImageKit1.RectRight = 800
+        tool.ImageKit1.RectBottom = 1200
+        tool.GcShapeButton5.PerformClick() ' cut: the left half
+        tool.Command12.PerformClick() ' grey
         Dim entry = LoadGuideCount(LabelPageSize)
         SaveBack(tool)
         Assert.Equal(entry + 1, LoadGuideCount(LabelPageSize))
-        Assert.Equal(Path.Combine(Gdata, "photo-1.JPG"), rdata(LabelPageSize, 7, entry).Split(","c)(10))
         Assert.False(tool.Visible)
-        GuideToolFactor = 0
+
+        Editor.Turn(form.GSBP2)
+        Dim saved = Editor.Annotations(Book, "Gdata", Book & ".1").Elements("Image").Single()
+        Assert.Equal(Path.Combine(Gdata, "red-1.JPG"), saved.Element("image_filename").Value.Replace("\", "/"))
+        Dim box = Editor.Rect(saved)
+        Assert.InRange(box.Left, placed(0).X - 1, placed(0).X + 1)
+        Assert.Equal(0.67, box.Width / box.Height, 2)
+        Assert.Equal(0, Editor.Pixels(Editor.BookFile(Book, "np1data", "1.jpg"), AddressOf Editor.Red))
     End Sub
 
     <Theory>
