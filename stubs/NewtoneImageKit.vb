@@ -529,15 +529,15 @@ Namespace Newtone.ImageKit.Win
 
     ''' <summary>
     ''' Holds one image and its objects and shows them fitted to the control. With Edit.EditEnable, a
-    ''' left drag selects and moves the object under the mouse, or draws a new line or rectangle when
-    ''' Edit.EditKind asks for one.
+    ''' left click selects the object under the mouse, and a drag moves the selection, or draws a new
+    ''' line, rectangle or ellipse when Edit.EditKind asks for one.
     ''' </summary>
     Public Class ImageKit
         Inherits Control
         Private _image As Bitmap
         Private _toolBar As IkToolBar
         Private _drawing As EditObject
-        Private _moveFrom As Point?
+        Private _drawFrom, _moveFrom As Point?
 
         Public Sub New()
             File = New ImageKitFile(Me)
@@ -654,26 +654,21 @@ Namespace Newtone.ImageKit.Win
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             If Edit.EditEnable AndAlso e.Button = MouseButtons.Left AndAlso _image IsNot Nothing Then
                 Dim p = ToImage(e.Location)
+                ' The topmost object under the mouse, its line widths included. A click on a selected
+                ' object keeps the selection, to move it whole; multi-select adds to it.
+                Dim hit = Edit.Objects.LastOrDefault(
+                    Function(o) Rectangle.Inflate(o.Bounds, o.PenWidth \ 2 + 5, o.PenWidth \ 2 + 5).Contains(p))
+                If hit Is Nothing OrElse Not Edit.MultiSelect Then
+                    If Not Edit.Selection.Contains(hit) Then Edit.Selected = hit
+                ElseIf Not Edit.Selection.Contains(hit) Then
+                    Edit.Selection.Add(hit)
+                End If
+                ' With a drawing tool, a drag from here draws; a click only selects.
                 If {KindOfEdit.kindOfLine, KindOfEdit.kindOfRectangle, KindOfEdit.kindOfEllipse}.Contains(Edit.EditKind) Then
+                    _drawFrom = p
+                ElseIf hit IsNot Nothing Then
                     Edit.KeepForUndo()
-                    _drawing = New EditObject With {.Kind = Edit.EditKind, .Left = p.X, .Top = p.Y, .Right = p.X, .Bottom = p.Y,
-                        .PenWidth = Edit.PenWidth, .ForeColor = Edit.ForeColor, .BackColor = Edit.BackColor, .Fill = Edit.Fill}
-                    Edit.Objects.Add(_drawing)
-                    Edit.Selected = _drawing
-                Else
-                    ' The topmost object under the mouse, its line widths included. A click on a selected
-                    ' object keeps the selection, to move it whole; multi-select adds to it.
-                    Dim hit = Edit.Objects.LastOrDefault(
-                        Function(o) Rectangle.Inflate(o.Bounds, o.PenWidth \ 2 + 5, o.PenWidth \ 2 + 5).Contains(p))
-                    If hit Is Nothing OrElse Not Edit.MultiSelect Then
-                        If Not Edit.Selection.Contains(hit) Then Edit.Selected = hit
-                    ElseIf Not Edit.Selection.Contains(hit) Then
-                        Edit.Selection.Add(hit)
-                    End If
-                    If hit IsNot Nothing Then
-                        Edit.KeepForUndo()
-                        _moveFrom = p
-                    End If
+                    _moveFrom = p
                 End If
                 Invalidate()
             End If
@@ -681,12 +676,19 @@ Namespace Newtone.ImageKit.Win
         End Sub
 
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
-            If _drawing IsNot Nothing OrElse _moveFrom.HasValue Then
+            If _drawFrom.HasValue OrElse _moveFrom.HasValue Then
                 Dim p = ToImage(e.Location)
+                If _drawFrom.HasValue AndAlso _drawing Is Nothing AndAlso p <> _drawFrom.Value Then
+                    Edit.KeepForUndo()
+                    _drawing = New EditObject With {.Kind = Edit.EditKind, .Left = _drawFrom.Value.X, .Top = _drawFrom.Value.Y,
+                        .PenWidth = Edit.PenWidth, .ForeColor = Edit.ForeColor, .BackColor = Edit.BackColor, .Fill = Edit.Fill}
+                    Edit.Objects.Add(_drawing)
+                    Edit.Selected = _drawing
+                End If
                 If _drawing IsNot Nothing Then
                     _drawing.Right = p.X
                     _drawing.Bottom = p.Y
-                Else
+                ElseIf _moveFrom.HasValue Then
                     For Each o In Edit.Selection
                         o.Offset(p.X - _moveFrom.Value.X, p.Y - _moveFrom.Value.Y)
                     Next
@@ -703,6 +705,7 @@ Namespace Newtone.ImageKit.Win
                 Edit.Undo()
             End If
             _drawing = Nothing
+            _drawFrom = Nothing
             _moveFrom = Nothing
             MyBase.OnMouseUp(e)
         End Sub
@@ -892,13 +895,13 @@ Namespace Newtone.ImageKit.Win
         Private ReadOnly _moveBackOne As New ToolStripButton("後へ")
         Private ReadOnly _properties As New ToolStripButton("設定")
         Private ReadOnly _line As New ToolStripButton("直線")
-        Private ReadOnly _rectangle As New ToolStripButton("四角形")
+        Private ReadOnly _rectangle As New ToolStripButton("四角")
         Private ReadOnly _ellipse As New ToolStripButton("楕円")
-        Private ReadOnly _fill As New ToolStripButton("塗りつぶし") With {.CheckOnClick = True}
-        Private ReadOnly _foreColor As New ToolStripButton("線の色")
-        Private ReadOnly _backColor As New ToolStripButton("塗りの色")
+        Private ReadOnly _fill As New ToolStripButton("塗り") With {.CheckOnClick = True}
+        Private ReadOnly _foreColor As New ToolStripButton("線色")
+        Private ReadOnly _backColor As New ToolStripButton("塗色")
         Private ReadOnly _penWidthLabel As New ToolStripLabel()
-        Private ReadOnly _penWidth As New NumericUpDown With {.Minimum = 1, .Maximum = 500, .Width = 60}
+        Private ReadOnly _penWidth As New NumericUpDown With {.Minimum = 1, .Maximum = 500, .MinimumSize = New Size(52, 0)}
         Private ReadOnly _penWidthBox As ToolStripControlHost
         Private _showingPen As Boolean
 

@@ -99,23 +99,23 @@ Public Class ToolBarTests
         Dim pen = form.Label56.Text
         Editor.Tab(form.GcTabPage8)
         Dim bar = form.IkToolBar2
-        Assert.Equal({"選択", "複数", "設定", "直線", "四角形", "楕円", "塗りつぶし", "線の色", "塗りの色", "ペン太さ", pen},
+        Assert.Equal({"選択", "複数", "設定", "直線", "四角", "楕円", "塗り", "線色", "塗色", "ペン太さ", pen},
                      bar.Items.Cast(Of ToolStripItem)().Where(Function(item) item.Available).Select(Function(item) item.Text))
         Dim width = form.ImageKit3.Width
         Dim height = form.ImageKit3.Height
         ' All on the right page: spread 1 has no left page.
         Tool(bar, "直線").PerformClick()
         Editor.Drag(form.ImageKit3, New Point(width * 6 \ 10, height \ 4), New Point(width * 9 \ 10, height \ 4))
-        Tool(bar, "四角形").PerformClick()
+        Tool(bar, "四角").PerformClick()
         Editor.Drag(form.ImageKit3, New Point(width * 6 \ 10, height \ 2), New Point(width * 8 \ 10, height * 3 \ 4))
         ' The pen set on the toolbar, red on blue and filled, is the selected rectangle's and the ellipse's;
         ' the ellipse's double click opens the dialog that widens it.
         DirectCast(bar.Items.OfType(Of ToolStripControlHost)().Single().Control, NumericUpDown).Value = 12
         Dialogs.Answer("OK", fill:=Dialogs.Swatch(Color.Red))
-        Tool(bar, "線の色").PerformClick()
+        Tool(bar, "線色").PerformClick()
         Dialogs.Answer("OK", fill:=Dialogs.Swatch(Color.Blue))
-        Tool(bar, "塗りの色").PerformClick()
-        Tool(bar, "塗りつぶし").PerformClick()
+        Tool(bar, "塗色").PerformClick()
+        Tool(bar, "塗り").PerformClick()
         Tool(bar, "楕円").PerformClick()
         Editor.Drag(form.ImageKit3, New Point(width * 6 \ 10, height * 8 \ 10), New Point(width * 8 \ 10, height * 9 \ 10))
         Dialogs.Answer("OK", fill:=Sub(dialog) Dialogs.AllControls(dialog).OfType(Of NumericUpDown)().Single().Value = 20)
