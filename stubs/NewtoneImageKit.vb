@@ -1164,8 +1164,7 @@ Namespace Newtone.ImageKit.Win
             Controls.AddRange({New Label With {.Text = "ペン太さ", .Location = New Point(12, 14), .AutoSize = True}, PenWidthBox,
                                New Label With {.Text = "線の色", .Location = New Point(12, 48), .AutoSize = True}, ForeColorButton,
                                New Label With {.Text = "塗りの色", .Location = New Point(12, 80), .AutoSize = True}, BackColorButton, FillBox, ok, cancel})
-            For Each swatch In {ForeColorButton, BackColorButton}
-                Dim button = swatch
+            For Each button In {ForeColorButton, BackColorButton}
                 AddHandler button.Click, Sub()
                                              Using dialog As New ColorDialog With {.Color = button.BackColor}
                                                  If dialog.ShowDialog(Me) = DialogResult.OK Then button.BackColor = dialog.Color

@@ -142,9 +142,7 @@ Public Class ToolBarTests
         Dim bar = form.IkToolBar1
         Assert.Equal({"選択", "複数", "全て", "削除", "戻す", "進む", "最前", "最後", "前へ", "後へ", "設定"},
                      bar.Items.Cast(Of ToolStripItem)().Where(Function(item) item.Available).Select(Function(item) item.Text))
-        Editor.AddImage(Editor.Photo("red.jpg", Color.Red, 400, 300))
-        Editor.ClickThumbnail(form.Thumbnail1, 0)
-        form.RightButton1.PerformClick()
+        Editor.PlacePhoto("red.jpg", Color.Red, 400, 300)
         Editor.Tab(form.GcTabPage8)
         Tool(form.IkToolBar2, "直線").PerformClick()
         Dim width = form.ImageKit3.Width

@@ -66,6 +66,13 @@ Friend Module Editor
         Forms.Form1.GcShapeButton5.PerformClick()
     End Sub
 
+    ''' <summary>Adds a photo of one colour to the book and places it in the right page's slot of the one-up layout.</summary>
+    Friend Sub PlacePhoto(name As String, colour As Color, width As Integer, height As Integer)
+        AddImage(Photo(name, colour, width, height))
+        ClickThumbnail(Forms.Form1.Thumbnail1, 0)
+        Forms.Form1.RightButton1.PerformClick()
+    End Sub
+
     Friend Function BookFile(ParamArray parts As String()) As String
         Return Path.Combine({Application.StartupPath}.Concat(parts).ToArray())
     End Function
@@ -98,9 +105,7 @@ Public Class SpreadTests
     <Fact>
     Public Sub ObjectsPlacedOnASpreadAreInItsFileAndPagesAfterATurnAndBackOnReturn()
         Dim form = Editor.NewBook("turnbook")
-        Editor.AddImage(Editor.Photo("red.jpg", Color.Red, 400, 300))
-        Editor.ClickThumbnail(form.Thumbnail1, 0)
-        form.RightButton1.PerformClick()
+        Editor.PlacePhoto("red.jpg", Color.Red, 400, 300)
 
         Editor.Turn(form.GSBP2)
         Dim placed = Editor.Annotations("turnbook", "Gdata", "turnbook.1").Element("Image")
@@ -136,9 +141,7 @@ Public Class PlacePhotoTests
     <Fact>
     Public Sub PhotoPickedInTheListIsPlacedInTheSlotKeepingItsShape()
         Dim form = Editor.NewBook("slotbook")
-        Editor.AddImage(Editor.Photo("wide.jpg", Color.Red, 800, 400))
-        Editor.ClickThumbnail(form.Thumbnail1, 0)
-        form.RightButton1.PerformClick()
+        Editor.PlacePhoto("wide.jpg", Color.Red, 800, 400)
 
         Dim placed = Editor.Annotations("gloadt").Element("Image")
         Assert.EndsWith("wide.jpg", placed.Element("image_filename").Value)
@@ -190,9 +193,7 @@ Public Class PlacePhotoTests
     <Fact>
     Public Sub PlacedPhotoMovesWithTheMouseAndIsPutBackWhenMovedOffThePage()
         Dim form = Editor.NewBook("movebook")
-        Editor.AddImage(Editor.Photo("red.jpg", Color.Red, 400, 300))
-        Editor.ClickThumbnail(form.Thumbnail1, 0)
-        form.RightButton1.PerformClick()
+        Editor.PlacePhoto("red.jpg", Color.Red, 400, 300)
         Dim scale = form.ImageKit3.Height / form.ImageKit3.Image.Height
         Dim placed = Editor.Rect(Editor.Annotations("gloadt").Element("Image")).Location
         Dim grip As New Point(CInt((placed.X + 20) * scale), CInt((placed.Y + 20) * scale))
@@ -248,9 +249,7 @@ Public Class BackgroundTests
     <Fact>
     Public Sub PickedBackgroundOrCoverIsWrittenAtThreeTimesThePageSizeAndObjectsStay()
         Dim form = Editor.NewBook("backbook")
-        Editor.AddImage(Editor.Photo("red.jpg", Color.Red, 400, 300))
-        Editor.ClickThumbnail(form.Thumbnail1, 0)
-        form.RightButton1.PerformClick()
+        Editor.PlacePhoto("red.jpg", Color.Red, 400, 300)
         Dim background = Editor.BookFile("backbook", "np1data", "1-b.jpg")
         File.SetLastWriteTime(background, New Date(2000, 1, 1))
 
@@ -278,9 +277,7 @@ Public Class ViewTests
     <Fact>
     Public Sub ZoomGivesThePageTheWholeFrameAndBackKeepingItsObjects()
         Dim form = Editor.NewBook("viewbook", "A4 (210x294 mm)")
-        Editor.AddImage(Editor.Photo("red.jpg", Color.Red, 400, 300))
-        Editor.ClickThumbnail(form.Thumbnail1, 0)
-        form.RightButton1.PerformClick()
+        Editor.PlacePhoto("red.jpg", Color.Red, 400, 300)
         Dim height = form.ImageKit3.Height
         Assert.True(form.CheckBox9.Visible)
 

@@ -174,9 +174,7 @@ Public Class GtoolTests
     <Fact>
     Public Sub SaveFromAPlacedPhotoPutsTheSavedImageInItsPlace()
         Dim form = Editor.NewBook(Book)
-        Editor.AddImage(Editor.Photo("red.jpg", Color.Red, 1600, 1200))
-        Editor.ClickThumbnail(form.Thumbnail1, 0)
-        form.RightButton1.PerformClick()
+        Editor.PlacePhoto("red.jpg", Color.Red, 1600, 1200)
         form.ImageKit3.Edit.SelectObject(1)
         Dim placed = form.ImageKit3.Edit.SelectedObjectDrawPoints
         Editor.Raise(form.ImageKit3, "OnDoubleClick", EventArgs.Empty)

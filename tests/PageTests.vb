@@ -7,9 +7,7 @@ Public Class PageTests
     Public Sub PasteCopiesThePagesObjectsAndBackgroundToAnotherSpread()
         Dim form = Editor.NewBook("pastebook")
         Editor.Turn(form.GSBP2)
-        Editor.AddImage(Editor.Photo("red.jpg", Color.Red, 400, 300))
-        Editor.ClickThumbnail(form.Thumbnail1, 0)
-        form.RightButton1.PerformClick()
+        Editor.PlacePhoto("red.jpg", Color.Red, 400, 300)
         form.GcShapeButton20.PerformClick()
         Assert.Equal("　　コピーしたレイアウトの貼付", form.GcShapeButton20.Text)
 
@@ -27,9 +25,7 @@ Public Class PageTests
     <Fact>
     Public Sub ClearRemovesThePagesObjectsAndRewritesItsBackgroundWhite()
         Dim form = Editor.NewBook("clearbook")
-        Editor.AddImage(Editor.Photo("red.jpg", Color.Red, 400, 300))
-        Editor.ClickThumbnail(form.Thumbnail1, 0)
-        form.RightButton1.PerformClick()
+        Editor.PlacePhoto("red.jpg", Color.Red, 400, 300)
         Dim background = Editor.BookFile("clearbook", "np1data", "1-b.jpg")
         File.SetLastWriteTime(background, New Date(2000, 1, 1))
 
@@ -88,9 +84,7 @@ Public Class PageTests
         Dim form = Editor.NewBook("bindbook")
         Program.DeleteBook("bindbook-c")
         Editor.Turn(form.GSBP2)
-        Editor.AddImage(Editor.Photo("red.jpg", Color.Red, 400, 300))
-        Editor.ClickThumbnail(form.Thumbnail1, 0)
-        form.RightButton1.PerformClick()
+        Editor.PlacePhoto("red.jpg", Color.Red, 400, 300)
         Assert.Equal(2, ProductKind)
 
         Dialogs.Answer("Save", "bindbook-c.np2")
@@ -140,9 +134,7 @@ Public Class PageTests
     Public Sub SwapPastesTheCopyAndKeepsThisPageForTheNextPaste()
         Dim form = Editor.NewBook("swapbook")
         Editor.Turn(form.GSBP2)
-        Editor.AddImage(Editor.Photo("red.jpg", Color.Red, 400, 300))
-        Editor.ClickThumbnail(form.Thumbnail1, 0)
-        form.RightButton1.PerformClick()
+        Editor.PlacePhoto("red.jpg", Color.Red, 400, 300)
         form.GcShapeButton20.PerformClick()
 
         Editor.Turn(form.GSBP3)
