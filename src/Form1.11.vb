@@ -78,7 +78,7 @@ Partial Public Class Form1
         If LabelPageSize = 26 And ProductKind = 2 Then
             cline2.Top = ImageKit3.Height - (k * scdz)
         Else
-            cline2.Top = ImageKit3.Height - (k * scdz)
+            cline2.Top = ImageKit3.Height - 3 - (k * scdz)
         End If
         cline2.Left = 0
         cline2.Width = ImageKit3.Width
