@@ -120,7 +120,7 @@ Partial Public Class Form1
         Dim n As Object
         For Each layer As Jiun.Windows.Forms.Layer In LayerControl1.SelectedLayer
             testdata = layer.Name
-            ReDim strary(10)
+            ReDim strary(11)
             n = 1
             Dim ss As String
             Dim lsiz As System.Drawing.Size
@@ -128,8 +128,8 @@ Partial Public Class Form1
             ss = testdata
             lsiz = layer.Size
             ' The layer name is a comma-separated record. Field k goes into strary(k), starting at
-            ' 1. An empty field stays Nothing. strary has indices up to 10, so a name with more
-            ' than ten fields indexes past the array.
+            ' 1. An empty field stays Nothing. strary has indices up to 11, so a name with more
+            ' than eleven fields indexes past the array.
             For i = 1 To Len(ss)
                 If "," = Mid(ss, i, 1) Then
                     n = n + 1
