@@ -447,13 +447,13 @@ Partial Public Class Form1
             ImageKitThumb1.UpdateThumbnailFile()
 
         End If
-        ImageKitThumb1.FilePath = "c:\np1-test"
+        ImageKitThumb1.FilePath = Mmain.Label1.Text
         ' The cache file for this view lives in the folder named by Mmain.Label1.
         ImageKitThumb1.ThumbnailFile = Mmain.Label1.Text & "\thumbnail.dat"
         ImageKitThumb1.GetFiles()
+        ImageKitThumb1.Display()
         '処理中を解除します
         Me.Cursor = Cursors.Default
-        ImageKitThumb1.Display()
 
     End Sub
     ' ページのレイアウト矩形を取り出します
