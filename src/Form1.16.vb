@@ -124,7 +124,13 @@ Partial Public Class Form1
         ' Removal goes through the selection, so clearing it first keeps SelectedLayerRemove from
         ' taking any other layer.
         LayerControl1.Layer.UnSelect() '全てのレイヤを選択解除
+        If PictureBox5.Image IsNot Nothing Then PictureBox5.Image.Dispose()
         PictureBox5.Image = Nothing
+        If Label14.Text <> "" And ImageKit1.ImageSize = 0 Then
+            MessageBox.Show("メモリエラーが起こる可能性があります、他のファイルを削除して貼り付け下さい。")
+            Label14.Text = ""
+            Exit Sub
+        End If
         For Each myLayer In LayerControl1.Layer.Items
             Dim loadf(20) As String
             Dim I As Object
@@ -200,10 +206,9 @@ Partial Public Class Form1
 
         With PictureBox5
             .SizeMode = PictureBoxSizeMode.StretchImage
-            ' And binds tighter than Or, so "白ぼかし" takes the Label53 file in every mode, while "白"
-            ' takes it only in フレーム mode. The test at 217 must stay identical so the preview and
-            ' the placed layer use the same file.
-            If GroupBox5.Text = "フレーム" And ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし" Then
+            ' Both "白" and "白ぼかし" take the Label53 file only in フレーム mode. The test at 217 must
+            ' stay identical so the preview and the placed layer use the same file.
+            If GroupBox5.Text = "フレーム" And (ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし") Then
                 .Image = Image.FromFile(Label53.Text)
             Else
                 .Image = Image.FromFile(Label14.Text)
@@ -212,7 +217,7 @@ Partial Public Class Form1
         Label30.Text = Label14.Text
         Dim yfn As String
 
-        If GroupBox5.Text = "フレーム" And ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし" Then
+        If GroupBox5.Text = "フレーム" And (ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし") Then
             yfn = Label53.Text
         Else
             yfn = Label30.Text
@@ -220,8 +225,8 @@ Partial Public Class Form1
         Dim HKBMP As Image
         HKBMP = Image.FromFile(yfn)
 
-        ' The old layer is already gone at this point, so this early exit leaves the page with
-        ' neither the old nor the new one.
+        ' The same size test also runs before the old layer is removed, so a zero size keeps the
+        ' old layer.
         gmcun = ImageKit1.ImageSize
         UpdateMemoryCounter()
         If gmcun = 0 Then
