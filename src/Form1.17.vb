@@ -20,14 +20,19 @@ Partial Public Class Form1
                 info5.Text = "クリックして下さい。"
                 info6.Text = ""
             End If
+            Cursor = Cursors.WaitCursor
             ImageKitThumb1.Clear()
             Label14.Text = ""
+            If PictureBox5.Image IsNot Nothing Then PictureBox5.Image.Dispose()
             PictureBox5.Image = Nothing
 
+            If PictureBox4.Image IsNot Nothing Then PictureBox4.Image.Dispose()
             PictureBox4.Image = Nothing
 
+            If PictureBox3.Image IsNot Nothing Then PictureBox3.Image.Dispose()
             PictureBox3.Image = Nothing
 
+            If PictureBox2.Image IsNot Nothing Then PictureBox2.Image.Dispose()
             PictureBox2.Image = Nothing
             ' Panel5 is laid over Panel2 at the tab control's top, taking Panel2's left edge
             ' and height at a fixed width of 214.
@@ -382,8 +387,8 @@ Partial Public Class Form1
             ComboBox1.Top = 211
 
             Panel5.Visible = True
-            ' The wait cursor is set only after the pictures have loaded, and it is reset a
-            ' few lines later.
+            ' The wait cursor, already set before the pictures load, is set again here and
+            ' is reset a few lines later.
             Cursor = Cursors.WaitCursor
             Dim sPath As String
             sPath = Application.StartupPath
