@@ -12,7 +12,13 @@ Partial Public Class Form1
         ' Clears any earlier selection, so only the layer marked in the loop is selected when the
         ' remove call runs.
         LayerControl1.Layer.UnSelect()
+        If PictureBox4.Image IsNot Nothing Then PictureBox4.Image.Dispose()
         PictureBox4.Image = Nothing
+        If Label14.Text <> "" And ImageKit1.ImageSize = 0 Then
+            MessageBox.Show("メモリエラーが起こる可能性があります、他のファイルを削除して貼り付け下さい。")
+            Label14.Text = ""
+            Exit Sub
+        End If
 
         For Each lay As Layer In LayerControl1.Layer.Items
 
@@ -98,14 +104,14 @@ me1:
         Else
 
             PictureBox4.SizeMode = PictureBoxSizeMode.StretchImage
-            If GroupBox5.Text = "フレーム" And ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし" Then
+            If GroupBox5.Text = "フレーム" And (ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし") Then
                 PictureBox4.Image = Image.FromFile(Label53.Text)
             Else
                 PictureBox4.Image = Image.FromFile(Label14.Text)
             End If
             Label31.Text = Label14.Text
             Dim img As String
-            If GroupBox5.Text = "フレーム" And ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし" Then
+            If GroupBox5.Text = "フレーム" And (ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし") Then
                 img = Label53.Text
             Else
                 img = Label31.Text
@@ -116,12 +122,13 @@ me1:
             gmcun = ImageKit1.ImageSize
 
             Call UpdateMemoryCounter()
-            ' This check runs after the old layer was removed, so on a zero size the page is left
-            ' without one.
+            ' The same size test also runs before the old layer is removed, so a zero size keeps the
+            ' old layer.
             If gmcun = 0 Then
                 MessageBox.Show("メモリエラーが起こる可能性があります、他のファイルを削除して貼り付け下さい。")
                 PictureBox4.Image = Nothing
                 Label14.Text = ""
+                stamp.Dispose()
                 Exit Sub
             End If
 
@@ -339,6 +346,8 @@ me1:
             End If
         Else
             PictureBox5.Width = 71
+            PictureBox5.Visible = True
+            PictureBox4.Width = 71
             PictureBox4.Visible = True
         End If
     End Sub
