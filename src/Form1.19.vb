@@ -16,9 +16,13 @@ Partial Public Class Form1
             info6.Text = ""
         End If
         Label14.Text = ""
+        If PictureBox5.Image IsNot Nothing Then PictureBox5.Image.Dispose()
         PictureBox5.Image = Nothing
+        If PictureBox4.Image IsNot Nothing Then PictureBox4.Image.Dispose()
         PictureBox4.Image = Nothing
+        If PictureBox3.Image IsNot Nothing Then PictureBox3.Image.Dispose()
         PictureBox3.Image = Nothing
+        If PictureBox2.Image IsNot Nothing Then PictureBox2.Image.Dispose()
         PictureBox2.Image = Nothing
         Panel5.Top = GcTabControl1.Top
         Panel5.Left = Panel2.Left
@@ -378,7 +382,7 @@ Partial Public Class Form1
 
         ' The bytes are read into memory first, so the bitmap holds no lock on the file and the
         ' JPEG can be written back over the same path when it already ends in .jpg.
-        Dim bitmap As New Bitmap(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(fileName)))
+        Using bitmap As New Bitmap(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(fileName)))
 
         '画質パラメータ設定
         Dim encParams As New System.Drawing.Imaging.EncoderParameters(1)
@@ -400,6 +404,7 @@ Partial Public Class Form1
 
         '保存処理実行
         bitmap.Save(outputFileName, encInfo, encParams)
+        End Using
     End Sub
 
     ''' <summary>
