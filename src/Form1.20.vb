@@ -597,7 +597,7 @@ Partial Public Class Form1
                 ' below.
                 tmp = System.Windows.Forms.Application.StartupPath & "\frame\memo"
                 ImageKitThumb1.FilePath = tmp
-                ImageKitThumb1.ThumbnailFile = tmp
+                ImageKitThumb1.ThumbnailFile = tmp & "\" & "thumbnail.dat"
                 ImageKitThumb1.Sort = 1
                 'ファイル名取得メソッド
                 ImageKitThumb1.GetFiles()
