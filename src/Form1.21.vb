@@ -219,7 +219,13 @@ Partial Public Class Form1
         Dim imyflame As Integer
         CaptionFlag = 0
         LayerControl1.Layer.UnSelect()
+        If PictureBox3.Image IsNot Nothing Then PictureBox3.Image.Dispose()
         PictureBox3.Image = Nothing
+        If Label14.Text <> "" And ImageKit1.ImageSize = 0 Then
+            MessageBox.Show("メモリエラーが起こる可能性があります、他のファイルを削除して貼り付け下さい。")
+            Label14.Text = ""
+            Exit Sub
+        End If
         Dim li2 As Object 'カウント用
         Dim str1 As String
         Dim li3 As Integer
@@ -254,9 +260,8 @@ Partial Public Class Form1
         If Label14.Text = "" Then Exit Sub
         With PictureBox3
             .SizeMode = PictureBoxSizeMode.StretchImage
-            ' And binds tighter than Or, so 白ぼかし always takes Label53 whatever the group caption
-            ' is, while 白 takes it only under フレーム.
-            If GroupBox5.Text = "フレーム" And ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし" Then
+            ' 白 and 白ぼかし take Label53 only under フレーム.
+            If GroupBox5.Text = "フレーム" And (ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし") Then
                 .Image = Image.FromFile(Label53.Text)
             Else
                 .Image = Image.FromFile(Label14.Text)
@@ -267,7 +272,7 @@ Partial Public Class Form1
         Dim filenamekk As String
         ' This must make the same choice as the preview above so the layer uses the file that was
         ' shown.
-        If GroupBox5.Text = "フレーム" And ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし" Then
+        If GroupBox5.Text = "フレーム" And (ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし") Then
             filenamekk = Label53.Text
         Else
             filenamekk = Label30.Text
@@ -281,6 +286,7 @@ Partial Public Class Form1
         ' before any layer is made.
         If gmcun = 0 Then
             MessageBox.Show("メモリエラーが起こる可能性があります、他のファイルを削除して貼り付け下さい。")
+            img.Dispose()
             PictureBox3.Image = Nothing
             Label14.Text = ""
             Exit Sub
