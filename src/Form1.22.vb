@@ -26,7 +26,13 @@ Partial Public Class Form1
         ' Clearing every selection first makes SelectedLayerRemove below remove only the frame
         ' layer marked as selected at 46.
         LayerControl1.Layer.UnSelect()
+        If PictureBox2.Image IsNot Nothing Then PictureBox2.Image.Dispose()
         PictureBox2.Image = Nothing
+        If Label14.Text <> "" And ImageKit1.ImageSize = 0 Then
+            MessageBox.Show("メモリエラーが起こる可能性があります、他のファイルを削除して貼り付け下さい。")
+            Label14.Text = ""
+            Exit Sub
+        End If
         Try
             For Each cflyer As Jiun.Windows.Forms.Layer In LayerControl1.Layer.Items
                 If cflyer.Name = "" Then
@@ -76,10 +82,9 @@ pichk2:
         End If
         With PictureBox2
             .SizeMode = PictureBoxSizeMode.StretchImage
-            ' And binds tighter than Or. "白ぼかし" therefore picks Label53 whatever GroupBox5 says,
-            ' while "白" needs the frame group as well. The test at 75 must stay identical so the
-            ' preview and the layer use the same file.
-            If GroupBox5.Text = "フレーム" And ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし" Then
+            ' "白" and "白ぼかし" pick Label53 only in the frame group. The test at 75 must stay
+            ' identical so the preview and the layer use the same file.
+            If GroupBox5.Text = "フレーム" And (ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし") Then
                 .Image = FromFile(Label53.Text)
             Else
                 .Image = FromFile(Label14.Text)
@@ -87,7 +92,7 @@ pichk2:
         End With
         Label31.Text = Label14.Text
         Dim lyfn As String
-        If GroupBox5.Text = "フレーム" And ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし" Then
+        If GroupBox5.Text = "フレーム" And (ComboBox6.Text = "白" Or ComboBox6.Text = "白ぼかし") Then
             lyfn = Label53.Text
         Else
             lyfn = Label31.Text
@@ -102,6 +107,7 @@ pichk2:
         If gmcun = 0 Then
             MessageBox.Show("メモリエラーが起こる可能性があります、他のファイルを削除して貼り付け下さい。")
             PictureBox2.Image = Nothing
+            gimg0.Dispose()
             Label14.Text = ""
             Exit Sub
         End If
@@ -133,7 +139,7 @@ pichk2:
             End If
         Else
             If CheckBox8.Checked = True Then
-                draglayer.Size = New Size(PhotoWidth, PhotoHeight)
+                draglayer.Size = New Size(PhotoWidth * GuideMargin, PhotoHeight * GuideMargin)
             ElseIf ComboBox5.Text = "ハーフサイズ" Then
                 If ProductKind = 4 Then
                     ' Width shrinks by the same 33 margins added to x at 96, so the right edge
@@ -161,6 +167,8 @@ pichk2:
             ' Position and size are stored unscaled, each divided by GuideMargin (X 400 at margin
             ' 2 becomes 200). The seven name fields follow, so the record holds 11 comma fields.
             rdata(LabelPageSize, 6, 0) = (draglayer.ClientRectangle.X / GuideMargin) & "," & (draglayer.ClientRectangle.Y / GuideMargin) & "," & (draglayer.Size.Width / GuideMargin) & "," & (draglayer.Size.Height / GuideMargin) & "," & draglayer.Name
+        Else
+            gimg0.Dispose()
         End If
         ' Clearing the pending path makes a repeated click delete rather than paste again.
         Label14.Text = ""
