@@ -49,9 +49,14 @@ Partial Public Class Form1
             ' Only the file name from the dialog is used. The project folder named sfilename under
             ' the startup path is copied to a sibling folder named after that file, whatever
             ' folder the dialog showed. Mid drops the last four characters, so "book-c.np2" gives
-            ' the folder "book-c". With DoNothing, cancelling the copy dialog raises no exception,
-            ' and the steps below still run.
-            My.Computer.FileSystem.CopyDirectory(cfs + "\" + sfilename, cfs + "\" + Mid(p3, 1, Len(p3) - 4), FileIO.UIOption.AllDialogs, FileIO.UICancelOption.DoNothing)
+            ' the folder "book-c". Cancelling the copy dialog ends this handler before the steps
+            ' below run.
+            Try
+                My.Computer.FileSystem.CopyDirectory(cfs + "\" + sfilename, cfs + "\" + Mid(p3, 1, Len(p3) - 4), FileIO.UIOption.AllDialogs, FileIO.UICancelOption.ThrowException)
+            Catch ex As OperationCanceledException
+                progress.Hide()
+                Exit Sub
+            End Try
             sizecht()
             cfs = System.Windows.Forms.Application.StartupPath
             ImageKit1.File.FileName = Thumbnail3.FilePath + "\1white_s.jpg"
