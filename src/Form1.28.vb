@@ -220,8 +220,8 @@ ChkiPosition:
         buttomy = topy + GuideHeightPreview
 
         ' The drop is written as a one-object annotation file in the startup folder, overwritten
-        ' on every drop, and then loaded into ImageKit3. lfilename is written into the XML as it
-        ' stands.
+        ' on every drop, and then loaded into ImageKit3. lfilename is written into the XML with
+        ' its reserved characters escaped.
         Dim strwr = New System.IO.StreamWriter(startupPath & "\gloadt", False, System.Text.Encoding.UTF8)
 
         strwr.WriteLine("<?xml version='1.0' encoding='utf-8' standalone='yes'?>")
@@ -235,7 +235,7 @@ ChkiPosition:
         strwr.WriteLine("   <rect_bottom>" & buttomy & "</rect_bottom>")
         strwr.WriteLine("   <penwidth>1</penwidth>")
         strwr.WriteLine("   <angle>0</angle>")
-        strwr.WriteLine("   <image_filename>" & lfilename & "</image_filename>")
+        strwr.WriteLine("   <image_filename>" & System.Security.SecurityElement.Escape(lfilename) & "</image_filename>")
         strwr.WriteLine(" </Image>")
         strwr.WriteLine("</EditObjects>")
         strwr.Close()
