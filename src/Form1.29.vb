@@ -84,13 +84,13 @@ Partial Public Class Form1
 
     Private Sub Button22_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button22.Click
         Dim wkErr As String = Application.StartupPath
-        ' Deleting the cache makes GetFiles rebuild the list in file-name order; a missing cache
-        ' file is not an error.
-        System.IO.File.Delete(wkErr & "\" & Module1.sfilename & "\Gdata\thumbnail.net")
         Dim str As String = wkErr & "\" & Module1.sfilename & "\Gdata"
         If Thumbnail1.ThumbnailFile.Length > 0 Then
             Thumbnail1.UpdateThumbnailFile()
         End If
+        ' Deleting the cache makes GetFiles rebuild the list in file-name order; a missing cache
+        ' file is not an error.
+        System.IO.File.Delete(wkErr & "\" & Module1.sfilename & "\Gdata\thumbnail.net")
         Dim wkCur As Cursor = Cursor.Current
         Cursor.Current = Cursors.WaitCursor
         Thumbnail1.Sort = Newtone.ImageKit.Win.ThumbnailSort.FileName
