@@ -88,9 +88,9 @@ Partial Public Class Form1
                         Dim myImageCodecInfo As System.Drawing.Imaging.ImageCodecInfo = _
                             GetEncoderInfo("image/jpeg")
 
-                        ' PaperType 7 names the back cover after Label32. Every other paper type
-                        ' always overwrites the fixed file h.jpg.
-                        If Module1.PaperType = 7 Then
+                        ' PaperType 7 names the back cover after Label32 when it has at least three
+                        ' characters. Otherwise the fixed file h.jpg is overwritten.
+                        If Module1.PaperType = 7 AndAlso Len(Me.Label32.Text) >= 3 Then
                             Dim strE As String = ""
                             Dim str1 As String = ""
                             strE = Me.Label32.Text
@@ -364,6 +364,10 @@ Partial Public Class Form1
             MessageBox.Show("テキストは25個までの貼り付けとなります。", "ユーザー様へ")
         End If
         Module1.LastSelectedFrame = 0
+        myPen.Dispose()
+        brushb.Dispose()
+        myFont.Dispose()
+        strf.Dispose()
         Exit Sub
     End Sub
 
