@@ -112,7 +112,7 @@ avf1:
         sr.WriteLine("   <rect_bottom>" & gsky2 & "</rect_bottom>")
         sr.WriteLine("   <penwidth>1</penwidth>")
         sr.WriteLine("   <angle>0</angle>")
-        sr.WriteLine("   <image_filename>" & gfile & "</image_filename>")
+        sr.WriteLine("   <image_filename>" & System.Security.SecurityElement.Escape(gfile) & "</image_filename>")
         sr.WriteLine(" </Image>")
         sr.WriteLine("</EditObjects>")
         sr.Close()
@@ -136,10 +136,10 @@ avf2:
         ' Page size 26 with product kind 2 keeps a 55-pixel on-screen margin inside the guide
         ' lines. Every other layout uses 15.
         If LabelPageSize = 26 And ProductKind = 2 Then
-            GuideHeight = (Math.Round((cline2.Top - 55) * GuideMargin) - Math.Round((cline1.Left + 55) * GuideMargin))
+            GuideHeight = (Math.Round((cline2.Top - 55) * GuideMargin) - Math.Round((cline1.Top + 55) * GuideMargin))
             GuideWidth = (Math.Round((cline4.Left - 55) * GuideMargin) - Math.Round((cline6.Left + 55) * GuideMargin))
         Else
-            GuideHeight = (Math.Round((cline2.Top - 15) * GuideMargin) - Math.Round((cline1.Left + 15) * GuideMargin))
+            GuideHeight = (Math.Round((cline2.Top - 15) * GuideMargin) - Math.Round((cline1.Top + 15) * GuideMargin))
             GuideWidth = (Math.Round((cline4.Left - 15) * GuideMargin) - Math.Round((cline6.Left + 15) * GuideMargin))
         End If
         ' Only the entry for the current GuideFormat is recomputed. Any other slot keeps whatever
