@@ -11,13 +11,14 @@ Partial Public Class Form1
         ' Child locations are relative to the scrolled client area, so the scroll is reset first
         ' so the positions set below are measured from the top-left.
         Panel3.AutoScrollPosition = New Point(0, 0)
-        ' Only GSBP1 to GSBP25 are hidden here. GSBP26 keeps its visibility and is placed only in
+        ' GSBP1 to GSBP25 are hidden here by name, and GSBP26 directly; GSBP26 is placed only in
         ' the last branch. Lookup is by control name, so a renamed button returns Nothing and the
         ' next line throws.
         For i As Object = 1 To 25
             Dim daics As String = "GSBP" & i
             Panel3.Controls.Item(daics).Visible = False
         Next
+        GSBP26.Visible = False
 
         If ProductKind = 3 Then    '製本１なら
             ' ProductKind 3 is tested before PaperType, so it takes this layout even for PaperType
