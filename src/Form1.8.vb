@@ -85,8 +85,11 @@ Partial Public Class Form1
         ' and converted to image pixels via GuideMargin, fits between cline6/cline4 and
         ' cline1/cline2.
         Do While ((Math.Round((cline6.Left + 15) * GuideMargin) + GuideWidthPreview >= Math.Round((cline4.Left - 15) * GuideMargin)) Or (Math.Round((cline1.Top + 15) * GuideMargin) + GuideHeightPreview >= Math.Round((cline2.Top - 15) * GuideMargin)))
+            Dim lastWidthPreview As Integer = GuideWidthPreview
+            Dim lastHeightPreview As Integer = GuideHeightPreview
             GuideWidthPreview = GuideWidthPreview * 0.9
             GuideHeightPreview = GuideHeightPreview * 0.9
+            If GuideWidthPreview = lastWidthPreview And GuideHeightPreview = lastHeightPreview Then Exit Do
         Loop
         ' Half the unused space centres the preview, e.g. (600 - 450) / 2 = 75.
         GuideTopPreview = CType((GuideWidth - GuideWidthPreview) / 2, Integer)
