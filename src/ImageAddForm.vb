@@ -92,9 +92,9 @@ Public Class ImageAddForm
         Dim imagechk As String
         Dim imgD As Single
         Dim imgD2 As Single
-        ' Label4 gets the full source path before any size check. GcShapeButton2_Click treats a
-        ' non-empty Label4 as a selection.
-        Label4.Text = e.pathName & e.fileName
+        ' Label4 is cleared before the size checks and gets the full source path only once the
+        ' image passes them. GcShapeButton2_Click treats a non-empty Label4 as a selection.
+        Label4.Text = ""
 
         ImageKit1.File.FileName = e.pathName & e.fileName
 
@@ -115,11 +115,11 @@ Public Class ImageAddForm
 
                     Exit Sub
                 ElseIf ans = System.Windows.Forms.DialogResult.OK Then
-                    ''横長さが縦より長い場合
-                    If ImageKit1.ImageWidth > ImageKit1.ImageHeight Then
+                    ''横長さの比率が上限の比率より大きい場合
+                    If ImageKit1.ImageWidth / 4300 > ImageKit1.ImageHeight / 3000 Then
                         Me.Cursor = Cursors.WaitCursor
-                        ' A wider image is scaled by width. For example, 6000x4000 gives imgD ≈
-                        ' 0.7167, which yields 4300x2867.
+                        ' An image wider than the 4300:3000 ratio is scaled by width. For example,
+                        ' 6000x4000 gives imgD ≈ 0.7167, which yields 4300x2867.
                         imgD = 4300 / ImageKit1.ImageWidth
                         ImageKit1.Effect.Resize(CInt(ImageKit1.ImageWidth * imgD), CInt(ImageKit1.ImageHeight * imgD), True)
                         ImageKit1.Refresh()
@@ -128,7 +128,7 @@ Public Class ImageAddForm
                     Else
                         Me.Cursor = Cursors.WaitCursor
 
-                        ' A taller or square image is scaled by height. For example, 3000x4500
+                        ' Any other image is scaled by height. For example, 3000x4500
                         ' gives imgD2 ≈ 0.6667, which yields 2000x3000.
                         imgD2 = 3000 / ImageKit1.ImageHeight
                         ImageKit1.Effect.Resize(CInt(ImageKit1.ImageWidth * imgD2), CInt(ImageKit1.ImageHeight * imgD2), True)
@@ -179,8 +179,8 @@ Public Class ImageAddForm
 
                     Exit Sub
                 ElseIf ans = System.Windows.Forms.DialogResult.OK Then
-                    ''横長さが縦より長い場合
-                    If ImageKit1.ImageWidth > ImageKit1.ImageHeight Then
+                    ''横長さの比率が上限の比率より大きい場合
+                    If ImageKit1.ImageWidth / 2816 > ImageKit1.ImageHeight / 2112 Then
                         Me.Cursor = Cursors.WaitCursor
                         imgD = 2816 / ImageKit1.ImageWidth
                         ImageKit1.Effect.Resize(CInt(ImageKit1.ImageWidth * imgD), CInt(ImageKit1.ImageHeight * imgD), True)
@@ -226,6 +226,7 @@ Public Class ImageAddForm
         ' Only images within the limits get here. Label7 supplies the destination file name for
         ' the copy.
         Label7.Text = e.fileName
+        Label4.Text = e.pathName & e.fileName
     End Sub
 
     Private Sub GcShapeButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GcShapeButton3.Click
