@@ -800,6 +800,25 @@ Public Class IntroductionForm
                     End If
 
                 End If
+            ElseIf GcRadioButton3.Checked = True Then
+                Label7.Text = "中綴じ製本"
+                If ComboBox2.Text = "8" Then
+                    If price(52) = 0 Then
+                        Label5.Text = "\1365円"
+                        Label23.Text = "(税込み)　2010/05月　現在"
+                    Else
+                        Label5.Text = "\ " & price(52) & "円"
+                        Label23.Text = price(0)
+                    End If
+                ElseIf ComboBox2.Text = "16" Then
+                    If price(53) = 0 Then
+                        Label5.Text = "\1575円"
+                        Label23.Text = "(税込み)　2010/05月　現在"
+                    Else
+                        Label5.Text = "\ " & price(53) & "円"
+                        Label23.Text = price(0)
+                    End If
+                End If
             End If
 
         ElseIf ComboBox1.Text = "メモ帳　(118x72 mm)" Then
@@ -1118,14 +1137,22 @@ Public Class IntroductionForm
                     .Items.Add("32")
                     .Text = "16"
                     Label7.Text = "リング製本"
-                    ' Only 正方大 has its own ring price here (index 26). Every other size starts
-                    ' from index 54.
+                    ' 正方大 (index 26) and 正方小 (index 49) have their own ring prices here. Every
+                    ' other size starts from index 54.
                     If ComboBox1.Text = "正方大 (182x182 mm)" Then
                         If price(26) = 0 Then
                             Label5.Text = "\2100円"
                             Label23.Text = "(税込み)　2010/05月　現在"
                         Else
                             Label5.Text = "\ " & price(26) & "円"
+                            Label23.Text = price(0)
+                        End If
+                    ElseIf ComboBox1.Text = "正方小 (145x145 mm)" Then
+                        If price(49) = 0 Then
+                            Label5.Text = "\1627円"
+                            Label23.Text = "(税込み)　2010/05月　現在"
+                        Else
+                            Label5.Text = "\ " & price(49) & "円"
                             Label23.Text = price(0)
                         End If
                     Else
@@ -1190,7 +1217,7 @@ Public Class IntroductionForm
 
         sfilename = TextBox1.Text
 
-        If System.IO.Directory.Exists(sfilename) Then
+        If System.IO.Directory.Exists(Application.StartupPath & "\" & sfilename) Then
 
             MessageBox.Show("[" & sfilename & "]は存在します、他のファイル名をお願いします。")
             Exit Sub
@@ -1510,7 +1537,7 @@ Public Class IntroductionForm
                                 _C1Pdf.Dispose()
                             End If
 
-                            strF2 = "C:\NP1-test\barcode.wmf"
+                            strF2 = Application.StartupPath & "/" & sfilename & "/np1data/barcode.wmf"
 
                             Dim objBitmap2 As New System.Drawing.Bitmap(strF2)
                             If no = 1 Then
@@ -1786,7 +1813,7 @@ Public Class IntroductionForm
                             ' 25 point square.
                             If kumip(page) = 20 Then
                                 Dim strF2 As String
-                                strF2 = "C:\NP1-test\barcode.wmf"
+                                strF2 = Application.StartupPath & "/" & sfilename & "/np1data/barcode.wmf"
                                 Dim objBitmap2 As New System.Drawing.Bitmap(strF2)
                                 _C1Pdf.DrawImage(objBitmap2, New Rectangle((PhotoX + (PhotoWidth / 15 * 1)), (PhotoY + (PhotoHeight / 5 * 4)), 25, 25), ContentAlignment.MiddleCenter, C1.C1Pdf.ImageSizeModeEnum.Stretch)
                                 _C1Pdf.Dispose()
@@ -2104,7 +2131,7 @@ Public Class IntroductionForm
                             ' the side.
                             If kumip(page) = PhotoCount And ProductKind = 3 Then
                                 Dim strF2 As String
-                                strF2 = "C:\NP1-test\barcode.wmf"
+                                strF2 = Application.StartupPath & "/" & sfilename & "/np1data/barcode.wmf"
                                 Dim objBitmap2 As New System.Drawing.Bitmap(strF2)
                                 _C1Pdf.DrawImage(objBitmap2, New Rectangle((PhotoX + (PhotoWidth / 8 * 3)), (PhotoY + (PhotoHeight / 6 * 5)), 25, 25), ContentAlignment.MiddleCenter, C1.C1Pdf.ImageSizeModeEnum.Stretch)
                                 _C1Pdf.Dispose()

@@ -58,6 +58,8 @@ Public Class WizardTests
     Public Sub NameChecksRefuseEmptyPlaceholderInvalidTrailingDotAndExistingNames()
         Program.Start()
         Directory.CreateDirectory(Path.Combine(Application.StartupPath, "existingbook"))
+        ' A file dialog can leave the current directory elsewhere; books are still found beside the program.
+        Environment.CurrentDirectory = Path.GetTempPath()
         Forms.StartForm.GcShapeButton1.PerformClick()
         Dim wizard = Forms.IntroductionForm
         For Each name In {"", "zaldelin名称を入れてください。", "a/b", "book.", "existingbook"}
