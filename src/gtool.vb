@@ -150,6 +150,7 @@ Public Class gtool
     Private Sub Command12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Command12.Click
         ' LayerNo -1 makes the copy and the effect act on the base image, not on the frame layer.
         ImageKit1.LayerNo = -1
+        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
         Handle = ImageKit1.CopyImage(0)
 
         If ImageKit1.ImageHandle = 0 Then Exit Sub
@@ -177,6 +178,7 @@ Public Class gtool
         End If
         ' Saturation -100 gives the grayscale. A zero return exits before Refresh.
         ret = ImageKit1.Effect.Chroma(x(0), y(0), cnt, -100) ' 座標指定エフェクト
+        If ret = 0 Then Me.Cursor = Cursors.Default
 
 
 
@@ -188,6 +190,7 @@ Public Class gtool
     End Sub
     Private Sub Command4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command4.Click
         ImageKit1.LayerNo = -1
+        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
         Handle = ImageKit1.CopyImage(0)
 
         If ImageKit1.ImageHandle = 0 Then Exit Sub
@@ -213,6 +216,7 @@ Public Class gtool
         End If
         ' Sharpen strength 3, with the same selection rule as the other effects.
         ret = ImageKit1.Effect.Sharp(x(0), y(0), cnt, 3) ' 座標指定エフェクト
+        If ret = 0 Then Me.Cursor = Cursors.Default
 
         If ret = 0 Then Exit Sub
         ImageKit1.Refresh()
@@ -222,6 +226,7 @@ Public Class gtool
 
     Private Sub Command9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Command9.Click
         ImageKit1.LayerNo = -1
+        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
         Handle = ImageKit1.CopyImage(0)
         If ImageKit1.ImageHandle = 0 Then Exit Sub
         'マウスで選択した領域の座標を設定（左上、右上、右下、左下）
@@ -246,6 +251,7 @@ Public Class gtool
         End If
         ' Blur strength 5.
         ret = ImageKit1.Effect.Blur(x(0), y(0), cnt, 5) ' 座標指定エフェクト
+        If ret = 0 Then Me.Cursor = Cursors.Default
         If ret = 0 Then Exit Sub
         ImageKit1.Refresh()
         ' マウスカーソル回復
@@ -338,6 +344,7 @@ Public Class gtool
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ImageKit1.LayerNo = -1
+        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
         Handle = ImageKit1.CopyImage(0)
         If ImageKit1.ImageHandle = 0 Then Exit Sub
         'マウスで選択した領域の座標を設定（左上、右上、右下、左下）
@@ -361,6 +368,7 @@ Public Class gtool
             ImageKit1.Effect.SelectMode = IMAGEKIT7Lib.AreaSelectModeConstants.AREASELECT_NONE ' 選択領域処理                    
         End If
         ret = ImageKit1.Effect.Chroma(x(0), y(0), cnt, -100) ' 座標指定エフェクト
+        If ret = 0 Then Me.Cursor = Cursors.Default
         If ret = 0 Then Exit Sub
 
         ' Area selection is off for both level steps, and the second one passes no points at all.
@@ -377,6 +385,7 @@ Public Class gtool
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ImageKit1.LayerNo = -1
+        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
         Handle = ImageKit1.CopyImage(0)
         If ImageKit1.ImageHandle = 0 Then Exit Sub
         'マウスで選択した領域の座標を設定（左上、右上、右下、左下）
@@ -403,6 +412,7 @@ Public Class gtool
         ' Adds 10 to each channel per press; Button3 uses -10, so one press of each roughly
         ' cancels except where channels clip at 0 or 255.
         ret = ImageKit1.Effect.RGBLevel(x(0), y(0), cnt, 10, 10, 10) ' 座標指定エフェクト
+        If ret = 0 Then Me.Cursor = Cursors.Default
         If ret = 0 Then Exit Sub
         ImageKit1.Refresh()
         ' マウスカーソル回復
@@ -412,6 +422,7 @@ Public Class gtool
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ImageKit1.LayerNo = -1
+        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
         Handle = ImageKit1.CopyImage(0)
         If ImageKit1.ImageHandle = 0 Then Exit Sub
         'マウスで選択した領域の座標を設定（左上、右上、右下、左下）
@@ -435,6 +446,7 @@ Public Class gtool
             ImageKit1.Effect.SelectMode = IMAGEKIT7Lib.AreaSelectModeConstants.AREASELECT_NONE ' 選択領域処理                    
         End If
         ret = ImageKit1.Effect.RGBLevel(x(0), y(0), cnt, -10, -10, -10) ' 座標指定エフェクト
+        If ret = 0 Then Me.Cursor = Cursors.Default
         If ret = 0 Then Exit Sub
         ImageKit1.Refresh()
         ' マウスカーソル回復
@@ -480,6 +492,7 @@ Public Class gtool
     ''' </summary>
     Private Sub GcShapeButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GcShapeButton5.Click
         '前回のエフェクト後ImagwkitにCopyしたものを利用
+        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
         Handle = ImageKit1.CopyImage(0)
         If ImageKit1.ImageHandle = 0 Then Exit Sub
 
@@ -693,6 +706,7 @@ Public Class gtool
         If CheckBox1.Checked = True Then
             GcShapeButton7.Image = ImageList1.Images(3)
             GcShapeButton6.Image = ImageList1.Images(2)
+            If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
             Handle = ImageKit1.CopyImage(0)
             If ImageKit1.ImageHandle = 0 Then Exit Sub
             'マウスで選択した領域の座標を設定（左上、右上、右下、左下）
@@ -716,6 +730,7 @@ Public Class gtool
                 ImageKit1.Effect.SelectMode = IMAGEKIT7Lib.AreaSelectModeConstants.AREASELECT_NONE ' 選択領域処理                    
             End If
             ret = ImageKit1.Effect.RGBLevel(x(0), y(0), cnt, 1, 2, 3) ' 座標指定エフェクト
+            If ret = 0 Then Me.Cursor = Cursors.Default
 
             If ret = 0 Then Exit Sub
             ImageKit1.Refresh()
@@ -724,6 +739,7 @@ Public Class gtool
         Else
             GcShapeButton7.Image = ImageList1.Images(0)
             GcShapeButton6.Image = ImageList1.Images(1)
+            If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
             Handle = ImageKit1.CopyImage(0)
             If ImageKit1.ImageHandle = 0 Then Exit Sub
             'マウスで選択した領域の座標を設定（左上、右上、右下、左下）
@@ -747,6 +763,7 @@ Public Class gtool
                 ImageKit1.Effect.SelectMode = IMAGEKIT7Lib.AreaSelectModeConstants.AREASELECT_NONE ' 選択領域処理                    
             End If
             ret = ImageKit1.Effect.RGBLevel(x(0), y(0), cnt, -1, -2, -3) ' 座標指定エフェクト
+            If ret = 0 Then Me.Cursor = Cursors.Default
 
             If ret = 0 Then Exit Sub
             ImageKit1.Refresh()
@@ -768,6 +785,7 @@ Public Class gtool
         ImageKit1.LayerNo = -1
 
         ' Undoイメージを設定
+        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
         Handle = ImageKit1.CopyImage(0)
         If ImageKit1.ImageHandle = 0 Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
@@ -1233,7 +1251,7 @@ b2:
                         sr.WriteLine("<EditObjects><Image><bymethod>False</bymethod>")
                         sr.WriteLine("<rect_left>" & Math.Round(LoadTempImageArray(1) * GuideMargin) & "</rect_left><rect_top>" & Math.Round(LoadTempImageArray(2) * GuideMargin) & "</rect_top>")
                         sr.WriteLine("<rect_right>" & Math.Round(LoadTempImageArray(1) * GuideMargin + LoadTempImageArray(3)) & "</rect_right><rect_bottom>" & Math.Round(LoadTempImageArray(2) * GuideMargin + LoadTempImageArray(4)) & "</rect_bottom>")
-                        sr.WriteLine("<penwidth>1</penwidth><angle>0</angle><image_filename>" & LoadTempImageArray(11) & "</image_filename></Image></EditObjects>")
+                        sr.WriteLine("<penwidth>1</penwidth><angle>0</angle><image_filename>" & System.Security.SecurityElement.Escape(LoadTempImageArray(11)) & "</image_filename></Image></EditObjects>")
                         sr.Close()
                         Form1.ImageKit3.Edit.AnnotationFileName = stmp & "\gloadt"
                         Form1.ImageKit3.Edit.LoadAnnotationFile()
@@ -1333,6 +1351,7 @@ b2:
 
         ImageKit1.LayerNo = -1
 
+        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
         Handle = ImageKit1.CopyImage(0)
 
         Dim Handle1 As Integer
@@ -1379,6 +1398,9 @@ b2:
         ' Only raster images can be merged; otherwise the image is freed and the merge stops.
         If ImageKit1.ImageKind <> IMAGEKIT7Lib.ImageKindConstants.ImageKind_Raster Then ' ラスタイメージか判定
             ImageKit1.FreeMemory(ImageKit1.ImageHandle) ' イメージの解放
+            ImageKit1.ImageHandle = 0
+            If Handle1 <> 0 Then ImageKit1.FreeMemory(Handle1)
+            Me.Cursor = Cursors.Default
 
             MsgBox("ラスタイメージを読み込んでください")
             Exit Sub
@@ -1403,7 +1425,11 @@ b2:
         Panel2.Left = 377
         Panel2.Width = 291
         gsavef = 1
+        RemoveHandler CheckBox1.CheckedChanged, AddressOf CheckBox1_CheckedChanged
         CheckBox1.Checked = False
+        AddHandler CheckBox1.CheckedChanged, AddressOf CheckBox1_CheckedChanged
+        GcShapeButton7.Image = ImageList1.Images(0)
+        GcShapeButton6.Image = ImageList1.Images(1)
         ' The circle cut stays locked after a merge; only Label15_TextChanged enables CheckBox1
         ' again.
         CheckBox1.Enabled = False
@@ -1616,6 +1642,7 @@ b2:
         ' what GcShapeButton2 restores.
         Dim Handle As Integer
         Handle = ImageKit1.CopyImage(ImageKit1.ImageHandle)
+        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
         If CheckBox4.Checked = True Then
             h = AxImageKit1.ImageHeight
             w = AxImageKit1.ImageWidth
@@ -1731,6 +1758,7 @@ b2:
 
 
         AxImageKit1.Effect.Resize(AxImageKit1.ImageWidth * 1.05, AxImageKit1.ImageHeight * 1.05, True)
+        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
 
         AxImageKit1.Refresh()
 
@@ -1756,6 +1784,7 @@ b2:
 
 
         AxImageKit1.Effect.Resize(AxImageKit1.ImageWidth * 0.95, AxImageKit1.ImageHeight * 0.95, True)
+        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
 
         AxImageKit1.Refresh()
 
@@ -1810,6 +1839,7 @@ b2:
 
             Dim Handle As Integer
             Handle = ImageKit1.CopyImage(ImageKit1.ImageHandle)
+            If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
             If CheckBox4.Checked = True Then
                 h = AxImageKit1.ImageHeight
                 w = AxImageKit1.ImageWidth
