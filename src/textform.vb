@@ -70,15 +70,17 @@ Public Class textform
             Dim chh As Integer
             If ((((dh * 0.9) - iy) / ch) < 4) Then
                 MessageBox.Show("文字列の長さ、行数が長すぎるため貼り付けができません" & vbLf & "文字列の長さ、行数を調整して下さい。", "zaldador２")
+                bg.Dispose()
+                gg.Dispose()
                 Exit Sub
             Else
                 chh = CInt(((dh * 0.9) - iy) / ch)  '欲しい大きさ
             End If
             FontDialog1.Font = New Font(Form1.ImageKit3.Edit.SelectedObjectFontName, chh, gfontstyle)
-            ' cf here divides the width measured at the old size by the size just chosen for
-            ' height, and this path has no under-4 refusal.
+            ' cf here divides the width measured at the old size by that old size, and this
+            ' path has no under-4 refusal.
             If dw < ix + gs.Width Then
-                Dim cf As Integer = CInt(gs.Width / FontDialog1.Font.Size)
+                Dim cf As Integer = CInt(gs.Width / ag)
                 '１行分の大きさ
                 Dim cwh As Integer = CInt((dw / 2 * 0.8) / cf)
                 '欲しい大きさフォントに合わせる
@@ -97,6 +99,8 @@ Public Class textform
             ' cf 60; with dw 1000, 450 / 60 = 7.5, and CInt rounds that to 8.
             If (((dw / 2) * 0.9) / cf) < 4 Then
                 MessageBox.Show("文字列の長さ、行数が長すぎるため貼り付けができません" & vbLf & "文字列の長さ、行数を調整して下さい。", "zaldador２")
+                bg.Dispose()
+                gg.Dispose()
                 Exit Sub
             Else
                 cwh = CInt((dw / 2 * 0.9) / cf)  '欲しい大きさ
@@ -105,7 +109,7 @@ Public Class textform
 
             If dh < iy + gs.Height Then
 
-                Dim ch As Integer = CInt(gs.Height / FontDialog1.Font.Size)
+                Dim ch As Integer = CInt(gs.Height / ag)
                 '１行分の大きさ
                 Dim chh As Integer
                 chh = CInt(((dh * 0.8) - iy) / ch)  '欲しい大きさ
