@@ -45,7 +45,7 @@ Partial Public Class Form1
             sgr5.Visible = False : sgr6.Visible = False : sgr7.Visible = False : sgr8.Visible = False
 
 
-            GuideHeight = cline2.Top - 15 - (cline1.Left + 15)
+            GuideHeight = cline2.Top - 15 - (cline1.Top + 15)
             GuideWidth = cline4.Left - 15 - (cline6.Left + 15)
 
             ' The header case is tested first, so PaperType 7 and ProductKind 4 apply only when

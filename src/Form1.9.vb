@@ -43,13 +43,13 @@ Partial Public Class Form1
         ' compounds across calls. Each term is rounded before subtracting, so the result can
         ' differ by one pixel from rounding the difference.
         If LabelPageSize = 26 And ProductKind = 2 Then
-            GuideHeight = CInt(Math.Round((cline2.Top - 55) * GuideMargin) - Math.Round((cline1.Left + 55) * GuideMargin))
+            GuideHeight = CInt(Math.Round((cline2.Top - 55) * GuideMargin) - Math.Round((cline1.Top + 55) * GuideMargin))
             GuideWidth = CInt(Math.Round((cline4.Left - 55) * GuideMargin) - Math.Round((cline6.Left + 55) * GuideMargin))
             ' Set after the Select, so this product overrides the layout-based inset for every
             ' count.
             cline = 22
         Else
-            GuideHeight = CInt(Math.Round((cline2.Top - 25) * GuideMargin) - Math.Round((cline1.Left + 25) * GuideMargin))
+            GuideHeight = CInt(Math.Round((cline2.Top - 25) * GuideMargin) - Math.Round((cline1.Top + 25) * GuideMargin))
             GuideWidth = CInt(Math.Round((cline4.Left - 25) * GuideMargin) - Math.Round((cline6.Left + 25) * GuideMargin))
         End If
 
@@ -426,8 +426,11 @@ Partial Public Class Form1
         ' fits there is left unchanged. Example: 1000 by 600 becomes 900 by 540, then 810 by
         ' 486.
         Do Until Math.Round((cline6.Left + 15) * GuideMargin) + GuideWidthPreview < Math.Round((cline4.Left - 15) * GuideMargin) And Math.Round((cline1.Top + 15) * GuideMargin) + GuideHeightPreview < Math.Round((cline2.Top - 15) * GuideMargin)
+            Dim lastWidthPreview As Integer = GuideWidthPreview
+            Dim lastHeightPreview As Integer = GuideHeightPreview
             GuideWidthPreview = CInt(GuideWidthPreview * 0.9)
             GuideHeightPreview = CInt(GuideHeightPreview * 0.9)
+            If GuideWidthPreview = lastWidthPreview And GuideHeightPreview = lastHeightPreview Then Exit Do
         Loop
         ' Centres the preview within the slot. GuideTopPreview takes half the spare width and
         ' GuideLeftPreview half the spare height. Example: a 600-wide preview in a 900-wide
