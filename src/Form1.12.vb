@@ -34,7 +34,7 @@ Partial Public Class Form1
         Dim sapa As String
         sapa = Application.StartupPath
 
-        GuideMarginCountFlag = 0
+        MemoryCounter = 0
 
         Label41.Text = CStr(0)
 
@@ -109,8 +109,8 @@ Partial Public Class Form1
             ' Fields 1 and 2 are scaled by GuideMargin and become the X and Y of the caption. For
             ' example, 100 and 40 with a GuideMargin of 2 give the point (200, 80). Non-numeric
             ' text here fails the implicit conversion.
-            GuideTop = nntuika(1) * GuideMargin
-            GuideLeft = nntuika(2) * GuideMargin
+            GuideX = nntuika(1) * GuideMargin
+            GuideY = nntuika(2) * GuideMargin
 
             Dim thin As New Pen(System.Drawing.Color.Transparent)
 
@@ -199,7 +199,7 @@ Partial Public Class Form1
 
             End If
 
-            Dim p1 As Point = New Point(GuideTop, GuideLeft)
+            Dim p1 As Point = New Point(GuideX, GuideY)
             ' The caption starts at 10 by 10 and the text layer is given the font, brush and
             ' format built above.
             Dim tl = New TextLayer(p1, New Size(10, 10), font2, thin, brush, st4, st)

@@ -69,15 +69,15 @@ Partial Public Class Form1
         ' another ProductKind, the frames come from PhotoWidth and PhotoHeight, while the preview
         ' offsets set here stay at 100.
         If LabelPageSize = 26 Then
-            GuideTopPreview = 100
-            GuideLeftPreview = 100
+            GuideXPreview = 100
+            GuideYPreview = 100
             ' Half the header width because the spread holds two pages. With HeaderWidth 3000,
             ' GuideWidth is 1300.
             GuideHeight = HeaderHeight - 200
             GuideWidth = HeaderWidth / 2 - 200
         Else
-            GuideTopPreview = 20
-            GuideLeftPreview = 20
+            GuideXPreview = 20
+            GuideYPreview = 20
             GuideHeight = PhotoHeight - 40
             GuideWidth = PhotoWidth / 2 - 40
         End If

@@ -156,9 +156,9 @@ Partial Public Class Form1
                     ' loadf(5) is the ImageSize recorded when this layer was placed, so removing
                     ' the layer gives that amount back. The counter is clamped so it never goes
                     ' below 0.
-                    GuideMarginCountFlag = GuideMarginCountFlag - loadf(5)
-                    If 0 >= GuideMarginCountFlag Then
-                        GuideMarginCountFlag = 0
+                    MemoryCounter = MemoryCounter - loadf(5)
+                    If 0 >= MemoryCounter Then
+                        MemoryCounter = 0
                     End If
                     rdata(LabelPageSize, 3, 0) = ""
                     loadf = New String(20) {}
@@ -169,9 +169,9 @@ Partial Public Class Form1
                     myLayer.Selected = True
                     LayerControl1.Layer.SelectedLayerRemove()
                     LoadBorderGuideLeftCount(LabelPageSize) = 0
-                    GuideMarginCountFlag = GuideMarginCountFlag - loadf(5)
-                    If 0 >= GuideMarginCountFlag Then
-                        GuideMarginCountFlag = 0
+                    MemoryCounter = MemoryCounter - loadf(5)
+                    If 0 >= MemoryCounter Then
+                        MemoryCounter = 0
                     End If
                     rdata(LabelPageSize, 10, 0) = ""
                     loadf = New String(20) {}
@@ -185,9 +185,9 @@ Partial Public Class Form1
                     myLayer.Selected = True
                     LayerControl1.Layer.SelectedLayerRemove()
                     LoadBorderLeftCount(LabelPageSize) = 0
-                    GuideMarginCountFlag = GuideMarginCountFlag - loadf(5)
-                    If 0 >= GuideMarginCountFlag Then
-                        GuideMarginCountFlag = 0
+                    MemoryCounter = MemoryCounter - loadf(5)
+                    If 0 >= MemoryCounter Then
+                        MemoryCounter = 0
                     End If
                     rdata(LabelPageSize, 8, 0) = ""
                     loadf = New String(20) {}

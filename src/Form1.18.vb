@@ -58,8 +58,8 @@ Partial Public Class Form1
                         LayerControl1.Layer.SelectedLayerRemove()
                         ' The layer's stored image size, field 5, is taken off the running total,
                         ' which is floored at 0.
-                        GuideMarginCountFlag = GuideMarginCountFlag - data(5)
-                        If GuideMarginCountFlag <= 0 Then GuideMarginCountFlag = 0
+                        MemoryCounter = MemoryCounter - data(5)
+                        If MemoryCounter <= 0 Then MemoryCounter = 0
                         rdata(LabelPageSize, 5, 0) = ""
 
                         ReDim data(20)
@@ -71,8 +71,8 @@ Partial Public Class Form1
                         lay.Selected = True
                         LoadBorderGuideRightCount(LabelPageSize) = 0
                         LayerControl1.Layer.SelectedLayerRemove()
-                        GuideMarginCountFlag = GuideMarginCountFlag - data(5)
-                        If GuideMarginCountFlag <= 0 Then GuideMarginCountFlag = 0
+                        MemoryCounter = MemoryCounter - data(5)
+                        If MemoryCounter <= 0 Then MemoryCounter = 0
                         rdata(LabelPageSize, 11, 0) = ""
 
                         ReDim data(20)
@@ -84,8 +84,8 @@ Partial Public Class Form1
                         lay.Selected = True
                         LoadBorderRightCount(LabelPageSize) = 0
                         LayerControl1.Layer.SelectedLayerRemove()
-                        GuideMarginCountFlag = GuideMarginCountFlag - data(5)
-                        If GuideMarginCountFlag <= 0 Then GuideMarginCountFlag = 0
+                        MemoryCounter = MemoryCounter - data(5)
+                        If MemoryCounter <= 0 Then MemoryCounter = 0
                         rdata(LabelPageSize, 9, 0) = ""
 
                         ReDim data(20)

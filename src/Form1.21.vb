@@ -230,7 +230,7 @@ Partial Public Class Form1
         Dim str1 As String
         Dim li3 As Integer
         ' Only the first frame layer on the page is removed before a new one is placed. Its size
-        ' field is given back to GuideMarginCountFlag, floored at 0, and the page record and frame
+        ' field is given back to MemoryCounter, floored at 0, and the page record and frame
         ' flag are cleared.
         For Each layer As Layer In LayerControl1.Layer.Items
             If layer.Name = "" Then Continue For
@@ -248,8 +248,8 @@ Partial Public Class Form1
                 layer.Selected = True
                 loadfl2c(LabelPageSize) = 0
                 LayerControl1.Layer.SelectedLayerRemove()
-                GuideMarginCountFlag = GuideMarginCountFlag - itemabc(5)
-                If GuideMarginCountFlag <= 0 Then GuideMarginCountFlag = 0
+                MemoryCounter = MemoryCounter - itemabc(5)
+                If MemoryCounter <= 0 Then MemoryCounter = 0
                 rdata(LabelPageSize, 4, 0) = ""
                 ReDim itemabc(20)
                 Exit For

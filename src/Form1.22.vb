@@ -61,8 +61,8 @@ Partial Public Class Form1
                     LayerControl1.Layer.SelectedLayerRemove()
                     ' Field 5 is the image size written into the name at 126. The string converts
                     ' implicitly to a number, and the counter is clamped so it never goes below 0.
-                    GuideMarginCountFlag = GuideMarginCountFlag - hzs(5)
-                    If GuideMarginCountFlag <= 0 Then GuideMarginCountFlag = 0
+                    MemoryCounter = MemoryCounter - hzs(5)
+                    If MemoryCounter <= 0 Then MemoryCounter = 0
                     rdata(LabelPageSize, 6, 0) = ""
                     ReDim hzs(20)
                     ' Leaves the loop right after removing, since changing Items inside For Each

@@ -17,16 +17,16 @@ Partial Public Class Form1
 
         ' These values stay in effect only when ComboBox2's text matches none of the five choices
         ' below, because every matching branch overwrites GuideHeight and GuideWidth.
-        ' GuideTopPreview and GuideLeftPreview are set only here.
+        ' GuideXPreview and GuideYPreview are set only here.
         If LabelPageSize = 26 Then
-            GuideTopPreview = 100 : GuideLeftPreview = 100     '枠内の余白
+            GuideXPreview = 100 : GuideYPreview = 100     '枠内の余白
             ' The header layout keeps a 100 margin on each side of each half. With HeaderWidth
             ' 2000, each half is 1000 wide and the frame 800.
             GuideHeight = HeaderHeight - 200    '枠の大きさ
             GuideWidth = HeaderWidth / 2 - 200
 
         Else
-            GuideTopPreview = 20 : GuideLeftPreview = 20     '枠内の余白
+            GuideXPreview = 20 : GuideYPreview = 20     '枠内の余白
             GuideHeight = PhotoHeight - 40
             GuideWidth = PhotoWidth / 2 - 40
 

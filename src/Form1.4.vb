@@ -332,8 +332,8 @@ Partial Public Class Form1
 
         Module1.CaptionFlag = 0
         LayerControl1.Layer.UnSelect()
-        Module1.GuideTop = GuideXCoords(GuideFormat) * Module1.GuideMargin
-        Module1.GuideLeft = GuideYCoords(GuideFormat) * Module1.GuideMargin
+        Module1.GuideX = GuideXCoords(GuideFormat) * Module1.GuideMargin
+        Module1.GuideY = GuideYCoords(GuideFormat) * Module1.GuideMargin
         Dim myPen As Pen = New Pen(Color.Transparent)
         Dim brushb As SolidBrush = New SolidBrush(Me.GcColorPicker1.SelectedColor)
         Dim bold As Integer = 0

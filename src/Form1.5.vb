@@ -94,8 +94,8 @@ avf1:
             Exit Sub
         End If
         gload2()
-        gskx1 = GuideXCoords(GuideFormat) + GuideTopPreview
-        gsky1 = GuideYCoords(GuideFormat) + GuideLeftPreview
+        gskx1 = GuideXCoords(GuideFormat) + GuideXPreview
+        gsky1 = GuideYCoords(GuideFormat) + GuideYPreview
         gskx2 = gskx1 + GuideWidthPreview
         gsky2 = gsky1 + GuideHeightPreview
         sname12 = bpath & "\" & "gloadt"
@@ -264,9 +264,9 @@ avf2:
         ' divided by 1.2. For example, 1,200,000,000 bytes free gives 1,000,000,000, and a total
         ' of 300,000,000 passes because 700,000,000 is more than 600,000,000. A failed check
         ' leaves the counter unchanged and resets gmcun to 0.
-        If My.Computer.Info.AvailablePhysicalMemory / 1.2 - (GuideMarginCountFlag + gmcun) > (GuideMarginCountFlag + gmcun) * 2 Then
-            GuideMarginCountFlag = GuideMarginCountFlag + gmcun
-            Label41.Text = GuideMarginCountFlag
+        If My.Computer.Info.AvailablePhysicalMemory / 1.2 - (MemoryCounter + gmcun) > (MemoryCounter + gmcun) * 2 Then
+            MemoryCounter = MemoryCounter + gmcun
+            Label41.Text = MemoryCounter
         Else
             gmcun = 0
         End If

@@ -112,9 +112,9 @@ Partial Public Class Form1
                 Me.LayerControl1.SelectedLayerRemove()
                 ' Field 5 is converted to a number here, so it must be numeric. The running total
                 ' is floored at 0.
-                GuideMarginCountFlag = GuideMarginCountFlag - CopyItemdtxt(5)
-                If GuideMarginCountFlag <= 0 Then
-                    GuideMarginCountFlag = 0
+                MemoryCounter = MemoryCounter - CopyItemdtxt(5)
+                If MemoryCounter <= 0 Then
+                    MemoryCounter = 0
                 End If
                 rdata(LabelPageSize, 2, CopyItemdtxt(2)) = ""
 
@@ -155,9 +155,9 @@ Partial Public Class Form1
                 If LoadGuideCount(LabelPageSize) = -1 Then
                     LoadGuideCount(LabelPageSize) = 0
                 End If
-                GuideMarginCountFlag = GuideMarginCountFlag - CopyItemdtxt(5)
-                If GuideMarginCountFlag <= 0 Then
-                    GuideMarginCountFlag = 0
+                MemoryCounter = MemoryCounter - CopyItemdtxt(5)
+                If MemoryCounter <= 0 Then
+                    MemoryCounter = 0
                 End If
                 If GuideToolFactor = 1 Then
                     ' The deleted guide's record is copied to the guide tool's label before the

@@ -27,8 +27,8 @@ Partial Public Class Form1
         ' Ratio of image pixels to on-screen control pixels, used to map screen positions into
         ' image space.
         GuideMargin = ImageKit3.Image.Height / ImageKit3.Height
-        GuideTop = CType(GuideXCoords(GuideFormat) * GuideMargin, Integer)
-        GuideLeft = CType(GuideYCoords(GuideFormat) * GuideMargin, Integer)
+        GuideX = CType(GuideXCoords(GuideFormat) * GuideMargin, Integer)
+        GuideY = CType(GuideYCoords(GuideFormat) * GuideMargin, Integer)
 
         If ImageKit1.ImageWidth >= ImageKit1.ImageHeight Then
             If GuideWidth >= GuideHeight Then
@@ -92,8 +92,8 @@ Partial Public Class Form1
             If GuideWidthPreview = lastWidthPreview And GuideHeightPreview = lastHeightPreview Then Exit Do
         Loop
         ' Half the unused space centres the preview, e.g. (600 - 450) / 2 = 75.
-        GuideTopPreview = CType((GuideWidth - GuideWidthPreview) / 2, Integer)
-        GuideLeftPreview = CType((GuideHeight - GuideHeightPreview) / 2, Integer)
+        GuideXPreview = CType((GuideWidth - GuideWidthPreview) / 2, Integer)
+        GuideYPreview = CType((GuideHeight - GuideHeightPreview) / 2, Integer)
 
     End Sub
 

@@ -432,11 +432,11 @@ Partial Public Class Form1
             GuideHeightPreview = CInt(GuideHeightPreview * 0.9)
             If GuideWidthPreview = lastWidthPreview And GuideHeightPreview = lastHeightPreview Then Exit Do
         Loop
-        ' Centres the preview within the slot. GuideTopPreview takes half the spare width and
-        ' GuideLeftPreview half the spare height. Example: a 600-wide preview in a 900-wide
+        ' Centres the preview within the slot. GuideXPreview takes half the spare width and
+        ' GuideYPreview half the spare height. Example: a 600-wide preview in a 900-wide
         ' slot gives 150. CInt rounds halves to even, so a spare of 5 gives 2.
-        GuideTopPreview = CInt((GuideWidth - GuideWidthPreview) / 2)
-        GuideLeftPreview = CInt((GuideHeight - GuideHeightPreview) / 2)
+        GuideXPreview = CInt((GuideWidth - GuideWidthPreview) / 2)
+        GuideYPreview = CInt((GuideHeight - GuideHeightPreview) / 2)
     End Sub
 #End Region
 

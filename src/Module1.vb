@@ -38,8 +38,8 @@ Module Module1
     Public price(69) As String
     Public testdata As String
 
-    Public GuideTop, GuideLeft, GuideHeight, GuideWidth As Integer
-    Public GuideTopPreview, GuideLeftPreview, GuideHeightPreview, GuideWidthPreview As Integer
+    Public GuideX, GuideY, GuideHeight, GuideWidth As Integer
+    Public GuideXPreview, GuideYPreview, GuideHeightPreview, GuideWidthPreview As Integer
     Public gswith, gshigt As Integer
     Public GuideFormat, pagesetl As Integer
 
@@ -59,7 +59,7 @@ Module Module1
     Public loaddatef As String
     Public CopyGuideFile As String
     Public prev As String
-    Public GuideMarginCountFlag, gmcun As Integer
+    Public MemoryCounter, gmcun As Integer
     Public GuideHalfFileName As String
     Public SheetAspect, GuideMargin, GuideToolFactor As Single
     ''' <summary>

@@ -237,8 +237,8 @@ Public Class PlacePhotoTests
                 Assert.True(page.Contains(box), name)
                 Assert.False(slots.Any(Function(other) other.IntersectsWith(box)), name)
                 slots.Add(box)
-                Assert.InRange(GuideTopPreview * 2 + GuideWidthPreview, GuideWidth - 1, GuideWidth + 1)
-                Assert.InRange(GuideLeftPreview * 2 + GuideHeightPreview, GuideHeight - 1, GuideHeight + 1)
+                Assert.InRange(GuideXPreview * 2 + GuideWidthPreview, GuideWidth - 1, GuideWidth + 1)
+                Assert.InRange(GuideYPreview * 2 + GuideHeightPreview, GuideHeight - 1, GuideHeight + 1)
             Next
         Next
     End Sub
