@@ -141,10 +141,10 @@ Public Class PlacePhotoTests
     <Fact>
     Public Sub PhotoPickedInTheListIsPlacedInTheSlotKeepingItsShape()
         Dim form = Editor.NewBook("slotbook")
-        Editor.PlacePhoto("wide.jpg", Color.Red, 800, 400)
+        Editor.PlacePhoto("wide&low.jpg", Color.Red, 800, 400)
 
         Dim placed = Editor.Annotations("gloadt").Element("Image")
-        Assert.EndsWith("wide.jpg", placed.Element("image_filename").Value)
+        Assert.EndsWith("wide&low.jpg", placed.Element("image_filename").Value)
         Dim box = Editor.Rect(placed)
         Assert.Equal(2.0, box.Width / box.Height, 1)
         ' Slot 2 of the one-up layout is the right page.
@@ -176,7 +176,7 @@ Public Class PlacePhotoTests
     <Fact>
     Public Sub PhotoDroppedOnThePageIsPlacedAtTheDropPoint()
         Dim form = Editor.NewBook("dropbook")
-        Dim file = Editor.Photo("red.jpg", Color.Red, 400, 300)
+        Dim file = Editor.Photo("red&white.jpg", Color.Red, 400, 300)
         Editor.AddImage(file)
         Editor.ClickThumbnail(form.Thumbnail1, 0)
         Dim dropAt As New Point(form.ImageKit3.Width * 3 \ 4, form.ImageKit3.Height \ 3)
