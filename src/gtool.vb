@@ -150,8 +150,7 @@ Public Class gtool
     Private Sub Command12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Command12.Click
         ' LayerNo -1 makes the copy and the effect act on the base image, not on the frame layer.
         ImageKit1.LayerNo = -1
-        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
-        Handle = ImageKit1.CopyImage(0)
+        TakeUndoCopy()
 
         If ImageKit1.ImageHandle = 0 Then Exit Sub
         'マウスで選択した領域の座標を設定（左上、右上、右下、左下）
@@ -190,8 +189,7 @@ Public Class gtool
     End Sub
     Private Sub Command4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command4.Click
         ImageKit1.LayerNo = -1
-        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
-        Handle = ImageKit1.CopyImage(0)
+        TakeUndoCopy()
 
         If ImageKit1.ImageHandle = 0 Then Exit Sub
         'マウスで選択した領域の座標を設定（左上、右上、右下、左下）
@@ -226,8 +224,7 @@ Public Class gtool
 
     Private Sub Command9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Command9.Click
         ImageKit1.LayerNo = -1
-        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
-        Handle = ImageKit1.CopyImage(0)
+        TakeUndoCopy()
         If ImageKit1.ImageHandle = 0 Then Exit Sub
         'マウスで選択した領域の座標を設定（左上、右上、右下、左下）
 
@@ -317,6 +314,12 @@ Public Class gtool
         ImageKit1.Refresh()
 
     End Sub
+    ''' <summary>Frees the last undo copy and keeps a copy of the image as it is now.</summary>
+    Private Sub TakeUndoCopy()
+        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
+        Handle = ImageKit1.CopyImage(0)
+    End Sub
+
     ''' <summary>
     ''' Reloads the file named in Label5 from disk, dropping every effect, and takes a fresh undo
     ''' copy. gsavef goes back to 0, so a later GcShapeButton8 save would be JPG.
@@ -344,8 +347,7 @@ Public Class gtool
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ImageKit1.LayerNo = -1
-        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
-        Handle = ImageKit1.CopyImage(0)
+        TakeUndoCopy()
         If ImageKit1.ImageHandle = 0 Then Exit Sub
         'マウスで選択した領域の座標を設定（左上、右上、右下、左下）
 
@@ -385,8 +387,7 @@ Public Class gtool
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ImageKit1.LayerNo = -1
-        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
-        Handle = ImageKit1.CopyImage(0)
+        TakeUndoCopy()
         If ImageKit1.ImageHandle = 0 Then Exit Sub
         'マウスで選択した領域の座標を設定（左上、右上、右下、左下）
 
@@ -422,8 +423,7 @@ Public Class gtool
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ImageKit1.LayerNo = -1
-        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
-        Handle = ImageKit1.CopyImage(0)
+        TakeUndoCopy()
         If ImageKit1.ImageHandle = 0 Then Exit Sub
         'マウスで選択した領域の座標を設定（左上、右上、右下、左下）
 
@@ -492,8 +492,7 @@ Public Class gtool
     ''' </summary>
     Private Sub GcShapeButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GcShapeButton5.Click
         '前回のエフェクト後ImagwkitにCopyしたものを利用
-        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
-        Handle = ImageKit1.CopyImage(0)
+        TakeUndoCopy()
         If ImageKit1.ImageHandle = 0 Then Exit Sub
 
         ' RectRight 0 is taken as no rectangle drawn; every cut needs a mouse-drawn selection.
@@ -706,8 +705,7 @@ Public Class gtool
         If CheckBox1.Checked = True Then
             GcShapeButton7.Image = ImageList1.Images(3)
             GcShapeButton6.Image = ImageList1.Images(2)
-            If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
-            Handle = ImageKit1.CopyImage(0)
+            TakeUndoCopy()
             If ImageKit1.ImageHandle = 0 Then Exit Sub
             'マウスで選択した領域の座標を設定（左上、右上、右下、左下）
 
@@ -739,8 +737,7 @@ Public Class gtool
         Else
             GcShapeButton7.Image = ImageList1.Images(0)
             GcShapeButton6.Image = ImageList1.Images(1)
-            If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
-            Handle = ImageKit1.CopyImage(0)
+            TakeUndoCopy()
             If ImageKit1.ImageHandle = 0 Then Exit Sub
             'マウスで選択した領域の座標を設定（左上、右上、右下、左下）
 
@@ -785,8 +782,7 @@ Public Class gtool
         ImageKit1.LayerNo = -1
 
         ' Undoイメージを設定
-        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
-        Handle = ImageKit1.CopyImage(0)
+        TakeUndoCopy()
         If ImageKit1.ImageHandle = 0 Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
         Dim hnb As Single
@@ -1351,8 +1347,7 @@ b2:
 
         ImageKit1.LayerNo = -1
 
-        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
-        Handle = ImageKit1.CopyImage(0)
+        TakeUndoCopy()
 
         Dim Handle1 As Integer
 
@@ -1638,11 +1633,6 @@ b2:
         gsavef = 1
         Me.Cursor = Cursors.WaitCursor
 
-        ' This local Handle hides the form-level undo copy, so choosing a frame does not change
-        ' what GcShapeButton2 restores.
-        Dim Handle As Integer
-        Handle = ImageKit1.CopyImage(ImageKit1.ImageHandle)
-        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
         If CheckBox4.Checked = True Then
             h = AxImageKit1.ImageHeight
             w = AxImageKit1.ImageWidth
@@ -1753,12 +1743,9 @@ b2:
         '★とりあえず
         gsavef = 1
         Me.Cursor = Cursors.WaitCursor
-        Dim Handle As Integer
-        Handle = ImageKit1.CopyImage(ImageKit1.ImageHandle)
 
 
         AxImageKit1.Effect.Resize(AxImageKit1.ImageWidth * 1.05, AxImageKit1.ImageHeight * 1.05, True)
-        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
 
         AxImageKit1.Refresh()
 
@@ -1779,12 +1766,9 @@ b2:
         '★とりあえず
         gsavef = 1
         Me.Cursor = Cursors.WaitCursor
-        Dim Handle As Integer
-        Handle = ImageKit1.CopyImage(ImageKit1.ImageHandle)
 
 
         AxImageKit1.Effect.Resize(AxImageKit1.ImageWidth * 0.95, AxImageKit1.ImageHeight * 0.95, True)
-        If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
 
         AxImageKit1.Refresh()
 
@@ -1837,9 +1821,6 @@ b2:
             gsavef = 1
             Me.Cursor = Cursors.WaitCursor
 
-            Dim Handle As Integer
-            Handle = ImageKit1.CopyImage(ImageKit1.ImageHandle)
-            If Handle <> 0 Then ImageKit1.FreeMemory(Handle)
             If CheckBox4.Checked = True Then
                 h = AxImageKit1.ImageHeight
                 w = AxImageKit1.ImageWidth
