@@ -126,11 +126,7 @@ Partial Public Class Form1
         LayerControl1.Layer.UnSelect() '全てのレイヤを選択解除
         If PictureBox5.Image IsNot Nothing Then PictureBox5.Image.Dispose()
         PictureBox5.Image = Nothing
-        If Label14.Text <> "" And ImageKit1.ImageSize = 0 Then
-            MessageBox.Show("メモリエラーが起こる可能性があります、他のファイルを削除して貼り付け下さい。")
-            Label14.Text = ""
-            Exit Sub
-        End If
+        If RefusedForZeroSize() Then Exit Sub
         For Each myLayer In LayerControl1.Layer.Items
             Dim loadf(20) As String
             Dim I As Object

@@ -14,11 +14,7 @@ Partial Public Class Form1
         LayerControl1.Layer.UnSelect()
         If PictureBox4.Image IsNot Nothing Then PictureBox4.Image.Dispose()
         PictureBox4.Image = Nothing
-        If Label14.Text <> "" And ImageKit1.ImageSize = 0 Then
-            MessageBox.Show("メモリエラーが起こる可能性があります、他のファイルを削除して貼り付け下さい。")
-            Label14.Text = ""
-            Exit Sub
-        End If
+        If RefusedForZeroSize() Then Exit Sub
 
         For Each lay As Layer In LayerControl1.Layer.Items
 

@@ -221,11 +221,7 @@ Partial Public Class Form1
         LayerControl1.Layer.UnSelect()
         If PictureBox3.Image IsNot Nothing Then PictureBox3.Image.Dispose()
         PictureBox3.Image = Nothing
-        If Label14.Text <> "" And ImageKit1.ImageSize = 0 Then
-            MessageBox.Show("メモリエラーが起こる可能性があります、他のファイルを削除して貼り付け下さい。")
-            Label14.Text = ""
-            Exit Sub
-        End If
+        If RefusedForZeroSize() Then Exit Sub
         Dim li2 As Object 'カウント用
         Dim str1 As String
         Dim li3 As Integer

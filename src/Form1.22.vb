@@ -28,11 +28,7 @@ Partial Public Class Form1
         LayerControl1.Layer.UnSelect()
         If PictureBox2.Image IsNot Nothing Then PictureBox2.Image.Dispose()
         PictureBox2.Image = Nothing
-        If Label14.Text <> "" And ImageKit1.ImageSize = 0 Then
-            MessageBox.Show("メモリエラーが起こる可能性があります、他のファイルを削除して貼り付け下さい。")
-            Label14.Text = ""
-            Exit Sub
-        End If
+        If RefusedForZeroSize() Then Exit Sub
         Try
             For Each cflyer As Jiun.Windows.Forms.Layer In LayerControl1.Layer.Items
                 If cflyer.Name = "" Then

@@ -271,6 +271,18 @@ avf2:
             gmcun = 0
         End If
     End Sub
+    ''' <summary>
+    ''' Refuses the picked image in Label14 when its size reads 0, before a handler removes the
+    ''' old layer of its kind: shows the memory warning, clears Label14 and returns True.
+    ''' </summary>
+    Private Function RefusedForZeroSize() As Boolean
+        If Label14.Text <> "" And ImageKit1.ImageSize = 0 Then
+            MessageBox.Show("メモリエラーが起こる可能性があります、他のファイルを削除して貼り付け下さい。")
+            Label14.Text = ""
+            Return True
+        End If
+        Return False
+    End Function
     Public Sub setutools()
         ' The menu is shown before its items are hidden, so the visibility changes below apply to
         ' the open menu.
