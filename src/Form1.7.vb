@@ -132,8 +132,8 @@ Partial Public Class Form1
         End If
 
         ' Only the listed combinations set SelectedPriceIndex; any other paper, binding and page
-        ' count keeps the value from the previous call. PaperType 7 has no case, and PaperType 1,
-        ' 8 and 9 ignore ProductKind.
+        ' count keeps the value from the previous call. PaperType 1, 8 and 9 ignore ProductKind,
+        ' and PaperType 7 (the memo pad, ring only) has one price, as in the wizard.
         If PaperType = 1 Then
             If PhotoCount = 16 Then
                 SelectedPriceIndex = 1
@@ -288,6 +288,8 @@ Partial Public Class Form1
                     SelectedPriceIndex = 58
                 End If
             End If
+        ElseIf PaperType = 7 Then
+            SelectedPriceIndex = 59
         ElseIf PaperType = 8 Then
             If PhotoCount = 20 Then
                 SelectedPriceIndex = 60

@@ -76,12 +76,15 @@ Public Class WizardTests
     <Fact>
     Public Sub PricesComeFromPriceIniOrAreBuiltIn()
         Dim priceIni = Path.Combine(Application.StartupPath, "price.ini")
-        File.WriteAllLines(priceIni, {"2026/12", "1234"})
+        File.WriteAllLines(priceIni, {"2026/12"}.Concat(Enumerable.Range(1, 69).Select(Function(i) CStr(1000 + i))))
         Program.Start(anew:=True)
         Forms.StartForm.GcShapeButton1.PerformClick()
         Forms.IntroductionForm.ComboBox1.Text = "A4 (210x294 mm)"
-        Assert.Equal("\ 1234円", Forms.IntroductionForm.Label5.Text)
+        Assert.Equal("\ 1001円", Forms.IntroductionForm.Label5.Text)
         Assert.Equal("2026/12", Forms.IntroductionForm.Label23.Text)
+        ' The editor's title shows the price that the wizard showed, the memo pad's too.
+        Editor.NewBook("memobook", size:="メモ帳　(118x72 mm)")
+        Assert.Contains("価格は\1059 ", Forms.Mmain.Text)
 
         File.Delete(priceIni)
         Program.Start(anew:=True)
