@@ -317,8 +317,9 @@ Partial Public Class Form1
             End If
         Next
 
-        ' The file is overwritten on each call, using the system default ANSI encoding.
-        Dim sw1 As New System.IO.StreamWriter("D:\SELVIREL-POD\SELVIREL-POD\test01b.txt", False, System.Text.Encoding.Default)
+        ' The file, test01b.txt beside the program, is overwritten on each call, using the system
+        ' default ANSI encoding.
+        Dim sw1 As New System.IO.StreamWriter(System.Windows.Forms.Application.StartupPath & "\test01b.txt", False, System.Text.Encoding.Default)
         Dim outText As String = ""
         For m = 0 To Ulist.Items.Count - 1
             outText &= (Ulist.Items.Item(m) & vbCrLf)

@@ -145,4 +145,14 @@ Public Class PageTests
         Assert.Null(Editor.Annotations("swapbook", "Gdata", "swapbook.b1").Element("Image"))
         Assert.Equal("　　コピーしたレイアウトの貼付", form.GcShapeButton20.Text)
     End Sub
+
+    <Fact>
+    Public Sub BackupWritesThePagesLayerListBesideTheProgram()
+        Dim form = Editor.NewBook("backupbook")
+        Dim list = Path.Combine(Application.StartupPath, "test01b.txt")
+        File.Delete(list)
+        form.backup()
+        Assert.True(File.Exists(list))
+        Assert.Equal(form.Ulist.Items.Cast(Of String)(), File.ReadAllLines(list))
+    End Sub
 End Class
