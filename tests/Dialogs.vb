@@ -47,10 +47,23 @@ Friend Module Dialogs
         Next
     End Function
 
+    ''' <summary>
+    ''' Stops the thread on which Mono's file dialog makes thumbnails of the folder's images. It holds a
+    ''' lock while it waits for the dialog's thread to draw each one, and closing the dialog waits for
+    ''' that lock, so a dialog closed while a folder of many images is still being drawn hangs.
+    ''' </summary>
+    Private Sub StopThumbnails(dialog As Form)
+        For Each view In AllControls(dialog).Where(Function(c) c.GetType().Name = "MWFFileView")
+            Dim maker = view.GetType().GetField("thumbCreator", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(view)
+            maker?.GetType().GetField("stopped", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(maker, True)
+        Next
+    End Sub
+
     Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
         Dim dialog = Application.OpenForms.Cast(Of Form)().LastOrDefault(
             Function(f) f.Modal AndAlso f.Visible AndAlso {"MessageBoxForm", "DialogForm", "PropertyDialog"}.Contains(f.GetType().Name))
         If dialog Is Nothing Then Exit Sub
+        StopThumbnails(dialog)
         Dim text = ""
         If dialog.GetType().Name = "MessageBoxForm" Then
             text = CStr(dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog))
@@ -66,8 +79,8 @@ Friend Module Dialogs
             Exit Sub
         End If
         _unansweredTicks = 0
-        ' Mono's file dialog makes thumbnails of the folder's images on a thread that deadlocks with a
-        ' click made meanwhile, so a file dialog is answered after a second.
+        ' The thumbnail thread, told to stop above, may still be drawing one, so a file dialog is
+        ' answered after a second.
         _fileDialogTicks += 1
         If dialog.GetType().Name = "DialogForm" AndAlso _fileDialogTicks < 10 Then Exit Sub
         _fileDialogTicks = 0
